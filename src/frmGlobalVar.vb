@@ -1,0 +1,56 @@
+Public Class frmGlobalVar
+
+    Private Sub StripvarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StripvarToolStripMenuItem.Click
+        'Strips out [var= syntax.
+        Dim Lines() As String
+        Lines = Split(Me.TextBox1.Text, vbNewLine, , 0)
+        Dim s As New System.Text.StringBuilder
+        For Each l As String In Lines
+            If l.StartsWith("[") Then
+                ' Only the first "=" becomes a comma: "[var a=b=c]" gives "a,b=c".
+                If InStr(l, "=") > 0 Then l = Replace(l, "=", ",", 1, 1, 0)
+                ' Text compare, so "[VAR " is removed too.
+                l = Replace(l, "[var ", "", , , 1)
+                If l.EndsWith("]") Then l = Strings.Left(l, l.Length - 1)
+            End If
+            s.AppendLine(l)
+        Next
+        Me.TextBox1.Text = s.ToString()
+
+    End Sub
+
+    Private Sub frmVar_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Me.TextBox1.Text = modGlobals.cGen.GlobalsToString()
+        ' Caret at start, nothing selected.
+        Me.TextBox1.Select(0, 0)
+
+    End Sub
+
+    Private Sub cmdSaveExit_Click(sender As Object, e As EventArgs) Handles cmdSaveExit.Click
+        Me.Save()
+        ' Hidden, not closed, so Load will not reload the text if shown again.
+        Me.Hide()
+
+    End Sub
+
+    Private Sub cmdApply_Click(sender As Object, e As EventArgs) Handles cmdApply.Click
+        Me.Save()
+
+    End Sub
+
+    Private Sub Save()
+        ' Parse before saving, or old values get written.
+        modGlobals.cGen.StringToGlobals(Me.TextBox1.Text)
+        modGlobals.cGen.SaveGlobals()
+
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
+        MsgBox("Variables defined here are global to the project. Local declarations override globals.")
+
+    End Sub
+
+    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
+
+    End Sub
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents cmdGenSelected As Button
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents tsbStatus As ToolStripStatusLabel
+    Public WithEvents cmdStopUpload As Button
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel7 As Panel
+    Public WithEvents cmdStopCompile As Button
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Public WithEvents TextBox1 As TextBox
+    Public WithEvents ColumnHeader2 As ColumnHeader
+    Public WithEvents Button1 As Button
+    Public WithEvents Button2 As Button
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents PictureBox3 As PictureBox
+    Friend WithEvents PictureBox4 As PictureBox
+    Friend WithEvents WhyFreeToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UploadToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UploadAsciiFileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UploadBinaryFileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ArchiveUnusedIncludeFilesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents AddTextToSelectedToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tspProgress As ToolStripProgressBar
+    Friend WithEvents ToolStripStatusLabel1 As ToolStripStatusLabel
+    Friend WithEvents cmdApplyFilters As Button
+    Public WithEvents Label3 As Label
+    Friend WithEvents AddTagsToSelectedTemplatesToolStripMenuItem As ToolStripMenuItem
+    Public WithEvents Label5 As Label
+    Public WithEvents txtTags As TextBox
+    Friend WithEvents cmbFilter As ComboBox
+    Friend WithEvents UploadImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DebugToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewLogFileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckForBetaVersionToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents CheckForUpdateToolStripMenuItem1 As ToolStripMenuItem
+    Public WithEvents Button3 As Button
+    Friend WithEvents QuickstartGuideToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Panel8 As Panel
+    Public WithEvents cmdMobFriendly As Button
+    Friend WithEvents EditGlobalVariablesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewUnusedVariablesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ListOutboundLinksToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CopyTitleDescKWToTemplateToolStripMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuSaveProjectAs As ToolStripMenuItem
+    Public WithEvents pbarfile As ToolStripSeparator
+    Public WithEvents mnuQuit As ToolStripMenuItem
+    Public WithEvents mnuFile As ToolStripMenuItem
+    Public WithEvents mnuRescan As ToolStripMenuItem
+    Public WithEvents mnuNewTemplate As ToolStripMenuItem
+    Public WithEvents mnuCopyTemplate As ToolStripMenuItem
+    Public WithEvents mnuTemplateMain As ToolStripMenuItem
+    Public WithEvents mnuAddTitlesToLinks As ToolStripMenuItem
+    Public WithEvents mnuAddAltToImages As ToolStripMenuItem
+    Public WithEvents tbar As ToolStripSeparator
+    Public WithEvents mnuReplace As ToolStripMenuItem
+    Public WithEvents mnuTidyMeta As ToolStripMenuItem
+    Public WithEvents mnuCSSFiles As ToolStripMenuItem
+    Public WithEvents pbarset As ToolStripSeparator
+    Public WithEvents mnuContentCreator As ToolStripMenuItem
+    Public WithEvents mnuSettings As ToolStripMenuItem
+    Public WithEvents mnuTools As ToolStripMenuItem
+    Public WithEvents mnuAbout As ToolStripMenuItem
+    Public WithEvents mnuHelpFile As ToolStripMenuItem
+    Public WithEvents pbarHelp As ToolStripSeparator
+    Public WithEvents mnuYgenSite As ToolStripMenuItem
+    Public WithEvents mnuSpacejockSite As ToolStripMenuItem
+    Public WithEvents mnuHelp As ToolStripMenuItem
+    Public WithEvents MainMenu1 As MenuStrip
+    Public WithEvents txtPageTitle As TextBox
+    Public WithEvents cmdSetKwd As Button
+    Public WithEvents cmdClearExt As Button
+    Public WithEvents cmdSetExt As Button
+    Public WithEvents txtExt As TextBox
+    Public WithEvents cmdSuggest As Button
+    Public WithEvents txtSuggested As TextBox
+    Public WithEvents txtKeywords As TextBox
+    Public WithEvents txtDesc As TextBox
+    Public WithEvents TimerUpdate As Timer
+    Public WithEvents txtProjTitle As TextBox
+    Public WithEvents cmdPreview As Button
+    Public WithEvents Timer1 As Timer
+    Public WithEvents cmdUploadAll As Button
+    Public WithEvents cmdUploadSel As Button
+    Public WithEvents cmdCopyRenum As Button
+    Public WithEvents cmdGenAll As Button
+    Public WithEvents cmdExit As Button
+    Public WithEvents Label6 As Label
+    Public WithEvents Label4 As Label
+    Public WithEvents Label8 As Label
+    Public WithEvents Label7 As Label
+    Public WithEvents _Label3_1 As Label
+    Public WithEvents _Label3_0 As Label
+    Public WithEvents Label2 As Label
+    Public WithEvents Label1 As Label
+End Class

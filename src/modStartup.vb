@@ -1,0 +1,21 @@
+Public Module modStartup
+    <STAThread>
+    Sub Main()
+
+        Try
+            ' These must run before any window is created, so before frmMain is constructed.
+            Application.EnableVisualStyles()
+            Application.SetCompatibleTextRenderingDefault(True)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+
+        ' A separate Try lets the window still open if the rendering setup fails.
+        Try
+            Dim f As New frmMain
+            Application.Run(f)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+End Module
