@@ -1,15 +1,15 @@
 Imports System.IO
 Imports System.Reflection
 Imports System.Text
-Imports LibLorbeto
-Imports LibLorbetoControls
-Imports LibLorbetoWin
-Imports LibLorbetoWin.Globals
+Imports LibSpacejock
+Imports LibSpacejockControls
+Imports LibSpacejockWin
+Imports LibSpacejockWin.Globals
 
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents Updater As LibLorbetoWin.frmUpdater
+    Private WithEvents Updater As LibSpacejockWin.frmUpdater
 
     Public WithEvents cmdPreviewOnline As Button
     Public WithEvents Label10 As Label
@@ -120,7 +120,7 @@ Partial Friend Class frmMain
 
             Dim i As Short
 
-            Dim vItem As LibLorbetoControls.CustomControls.clsRow
+            Dim vItem As LibSpacejockControls.CustomControls.clsRow
             Dim BufferText As String = ""
             Dim Filepath As String = ""
             Dim RunList As String = ""

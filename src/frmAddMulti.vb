@@ -1,4 +1,4 @@
-Imports LibLorbetoWin.Globals.modGlobals
+Imports LibSpacejockWin.Globals.modGlobals
 
 Public Class frmAddMulti
 

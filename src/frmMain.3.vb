@@ -479,8 +479,8 @@ Partial Friend Class frmMain
 
 
             ' FindString does a prefix match. It returns -1 when nothing matches, which clears the
-            ' selection.
-            cmbFilter.SelectedIndex = cmbFilter.FindString(Filter)
+            ' selection; an empty filter would match the first tag, so it clears the selection too.
+            cmbFilter.SelectedIndex = If(Filter = "", -1, cmbFilter.FindString(Filter))
 
             Files.Clear()
             cFile.FillFiles(cPaths.ProjectPath(), "*.css", Files)

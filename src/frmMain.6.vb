@@ -74,7 +74,7 @@ Partial Friend Class frmMain
       cNews.Filename = cGen.CompiledFilename(cNewsTemplateFiles(i))
       ' The story number is the last four characters of the file name without its extension, so
       ' "news0012.template" gives 12.
-      cNews.iNum = Val(Right(cFile.FileWithoutExt(cNewsTemplateFiles(i)), 4))
+      cNews.iNum = Val(Microsoft.VisualBasic.Right(cFile.FileWithoutExt(cNewsTemplateFiles(i)), 4))
 
       cFile.LoadTextFile(System.IO.Path.Combine(sTemplatePath, cNewsTemplateFiles(i)), Overview_All)
 
@@ -127,7 +127,7 @@ Partial Friend Class frmMain
                 ' name before a second parse attempt. If both attempts fail, dDate is left
                 ' unchanged.
                 For j = 1 To 12
-                  cNews.strDate = Replace(cNews.strDate, Left(cDateSubs.FullEnglishMonthNames(j), 4) + " ", cDateSubs.FullEnglishMonthNames(j) + " ")
+                  cNews.strDate = Replace(cNews.strDate, Microsoft.VisualBasic.Left(cDateSubs.FullEnglishMonthNames(j), 4) + " ", cDateSubs.FullEnglishMonthNames(j) + " ")
                 Next
 
                 If Date.TryParse(cNews.strDate, [cDate]) Then

@@ -1,12 +1,12 @@
 Option Explicit On
 
-Imports LibLorbeto
-Imports LibLorbeto.CryptoSlim
-Imports LibLorbeto.SJFile
-Imports LibLorbeto.SJListFunctions
-Imports LibLorbetoControls.CustomControls
-Imports LibLorbetoWin
-Imports LibLorbetoWin.Globals
+Imports LibSpacejock
+Imports LibSpacejock.CryptoSlim
+Imports LibSpacejock.SJFile
+Imports LibSpacejock.SJListFunctions
+Imports LibSpacejockControls.CustomControls
+Imports LibSpacejockWin
+Imports LibSpacejockWin.Globals
 
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
@@ -24,7 +24,7 @@ Partial Class frmMain
         Dim BaseURL As String
         Dim FullRemotePath As String
         Dim nFilesToUpload As Integer
-        Dim FluentFtp As LibLorbeto.clsFTPFluent
+        Dim FluentFtp As LibSpacejock.clsFTPFluent
         Dim UploadList As System.Collections.ObjectModel.Collection(Of System.IO.FileInfo)
         Dim oFile As System.IO.FileInfo
         ' Returns before any UI change, so there is nothing to restore.
@@ -86,7 +86,7 @@ Partial Class frmMain
         tspProgress.Maximum = nFilesToUpload
         tspProgress.Value = 0
 
-        FluentFtp = New LibLorbeto.clsFTPFluent
+        FluentFtp = New LibSpacejock.clsFTPFluent
         AddFTPHandlers(FluentFtp)
 
         Try
@@ -196,7 +196,7 @@ HideProgress:
     End Sub
 
     Private Sub QuickstartGuideToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles QuickstartGuideToolStripMenuItem.Click
-        Dim oWww As New LibLorbeto.clsWww
+        Dim oWww As New LibSpacejock.clsWww
         Dim strURL As String = "http://www.lorbeto.com/yGen2_Quickstart.html"
         oWww.WebSiteVisit(strURL)
     End Sub

@@ -1,6 +1,6 @@
-Imports LibLorbeto
-Imports LibLorbetoControls
-Imports LibLorbetoWin.Globals.modGlobals
+Imports LibSpacejock
+Imports LibSpacejockControls
+Imports LibSpacejockWin.Globals.modGlobals
 
 Friend Class frmSettings
 
@@ -41,7 +41,7 @@ Friend Class frmSettings
 
 	Private Sub cmdProxy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdProxy.Click
 		
-		Dim f As New LibLorbetoWin.frmProxy
+		Dim f As New LibSpacejockWin.frmProxy
 
         f.ShowDialog()
 	End Sub

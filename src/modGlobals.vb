@@ -2,7 +2,7 @@ Module modGlobals
     ''' <summary>
     ''' Has no New, so it is Nothing until assigned.
     ''' </summary>
-    Public cProject As LibLorbeto.clsSettings
+    Public cProject As LibSpacejock.clsSettings
     Public Cache As New clsCache
     ''' <summary>
     ''' Shared instance; frmGlobalVar reads and writes globals through it.

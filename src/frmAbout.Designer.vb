@@ -1,0 +1,80 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmAbout
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblTitle = New System.Windows.Forms.Label()
+        Me.lblVersion = New System.Windows.Forms.Label()
+        Me.lblCopyright = New System.Windows.Forms.Label()
+        Me.cmdOK = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'lblTitle
+        '
+        Me.lblTitle.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Bold)
+        Me.lblTitle.Location = New System.Drawing.Point(12, 12)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(336, 30)
+        Me.lblTitle.TabIndex = 0
+        '
+        'lblVersion
+        '
+        Me.lblVersion.Location = New System.Drawing.Point(12, 50)
+        Me.lblVersion.Name = "lblVersion"
+        Me.lblVersion.Size = New System.Drawing.Size(336, 20)
+        Me.lblVersion.TabIndex = 1
+        '
+        'lblCopyright
+        '
+        Me.lblCopyright.Location = New System.Drawing.Point(12, 76)
+        Me.lblCopyright.Name = "lblCopyright"
+        Me.lblCopyright.Size = New System.Drawing.Size(336, 20)
+        Me.lblCopyright.TabIndex = 2
+        '
+        'cmdOK
+        '
+        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.cmdOK.Location = New System.Drawing.Point(273, 108)
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOK.Size = New System.Drawing.Size(75, 26)
+        Me.cmdOK.TabIndex = 3
+        Me.cmdOK.Text = "OK"
+        '
+        'frmAbout
+        '
+        Me.AcceptButton = Me.cmdOK
+        Me.ClientSize = New System.Drawing.Size(360, 146)
+        Me.Controls.Add(Me.lblTitle)
+        Me.Controls.Add(Me.lblVersion)
+        Me.Controls.Add(Me.lblCopyright)
+        Me.Controls.Add(Me.cmdOK)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmAbout"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "About"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents lblVersion As System.Windows.Forms.Label
+    Friend WithEvents lblCopyright As System.Windows.Forms.Label
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+End Class
