@@ -550,8 +550,8 @@ Public Class clsGen
 	Public Sub StringToGlobals(strTemp As String)
 		colGlobals.Clear()
 		Dim v As clsVar
-		' Lines must be separated by CR LF. Lines without a comma are skipped.
-		Dim GlobalLines() As String = Split(strTemp, vbCrLf)
+		' Lines end in LF, with or without a CR before it. Lines without a comma are skipped.
+		Dim GlobalLines() As String = strTemp.Split({vbCrLf, vbLf}, StringSplitOptions.None)
 		For Each Line As String In GlobalLines
 			If Line.Trim <> "" And (Line.Contains(",")) Then
 				' The line is split at the first comma only, so values may contain commas. A later

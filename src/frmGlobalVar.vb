@@ -3,7 +3,7 @@ Public Class frmGlobalVar
     Private Sub StripvarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StripvarToolStripMenuItem.Click
         'Strips out [var= syntax.
         Dim Lines() As String
-        Lines = Split(Me.TextBox1.Text, vbNewLine, , 0)
+        Lines = Me.TextBox1.Text.Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Dim s As New System.Text.StringBuilder
         For Each l As String In Lines
             If l.StartsWith("[") Then

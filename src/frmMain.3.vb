@@ -109,6 +109,8 @@ Partial Friend Class frmMain
 	
 	
     Private Sub cmdSetKwd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSetKwd.Click
+        ' Suggestions are comma-separated; the keywords box shows "; ", which SetInfo saves.
+        txtKeywords.Text = Replace(txtSuggested.Text, ",", "; ")
     End Sub
 	
 	Private Sub cmdStopUpload_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdStopUpload.Click

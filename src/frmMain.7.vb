@@ -255,10 +255,10 @@ HideProgress:
             If nFilecount > 5 Then cDelay.RegularDoEvents()
 
             'find web filename
-            Dim pos As Integer = InStr(strFilename, "\Templates")
-            ' Skips past "\Templates" and the backslash after it to get the path relative to the
-            ' template folder. For example, "C:\Site\Templates\a\b.tpl" gives "a\b.tpl". This
-            ' relies on the path containing "\Templates".
+            Dim pos As Integer = InStr(strFilename, IO.Path.DirectorySeparatorChar & "Templates")
+            ' Skips past the separator, "Templates" and the separator after it to get the path
+            ' relative to the template folder. For example, "C:\Site\Templates\a\b.tpl" gives
+            ' "a\b.tpl". This relies on the path containing the Templates folder.
             pos = pos + Len("\Templates")
             strWebFilename = cGen.BuildWebFilename(Mid(strFilename, pos + 1))
             colWebFileNames.Add(strWebFilename)
@@ -282,7 +282,7 @@ HideProgress:
 
 
             'remove all but the http links
-            For i As Integer = colLinks.Count - 1 To 0 Step (-1)
+            For i As Integer = colLinks.Count To 1 Step (-1)
                 ' Walking from the end keeps the indexes still to be visited valid after a Remove.
                 ' Repeats inside one page pass this filter, because the set is only filled in the
                 ' output loop below.

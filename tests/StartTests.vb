@@ -1,0 +1,104 @@
+''' <summary>
+''' The program run as a user runs it: its own start, in a separate process under Xvfb.
+''' </summary>
+Public Class StartTests
+    Private Shared Function Launch(DataHome As String, ParamArray Args() As String) As Process
+        Dim Info As New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(BinDir, "yGen2.exe")}.Concat(Args).Select(Function(a) """" & a & """")))
+        Info.UseShellExecute = False
+        Info.EnvironmentVariables("XDG_DATA_HOME") = DataHome
+        Info.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(Info)
+    End Function
+
+    Private Shared Function NewDataHome(ParamArray Settings() As String) As String
+        Dim Home As String = NewFolder()
+        WriteAppSettings(Path.Combine(Home, "yGen2"), Settings)
+        Return Home
+    End Function
+
+    Private Shared Function WaitFor(Condition As Func(Of Boolean), Seconds As Integer) As Boolean
+        Dim Until As Date = Now.AddSeconds(Seconds)
+        Do Until Condition() OrElse Now > Until
+            Threading.Thread.Sleep(200)
+        Loop
+        Return Condition()
+    End Function
+
+    Private Shared Function AppSettings(Home As String) As String
+        Try
+            Return File.ReadAllText(Path.Combine(Home, "yGen2", "yGen.ini"))
+        Catch ex As IOException
+            Return ""
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub Batch_GeneratesEveryPageAndExits()
+        Dim Project As String = CopySample()
+        Dim Folder As String = Path.GetDirectoryName(Project)
+        Dim p As Process = Launch(NewDataHome(), "/AUTO", Project)
+        Assert.True(p.WaitForExit(90000))
+        Dim Index As String = Read(Folder, "index.html")
+        Assert.Contains("<title>Welcome - The Sample Site</title>", Index)
+        Assert.Contains("<h1>Welcome</h1>", Index)
+        Assert.Contains("<p>&copy; The Sample Site</p>", Index)
+        Assert.DoesNotContain("[", Index)
+        Assert.Contains("<h1>About The Sample Site</h1>", Read(Folder, "about.html"))
+        Assert.Contains("http://www.example.com/about.html", Read(Folder, Path.Combine("Includes", "autositemap.inc")))
+    End Sub
+
+    <Fact>
+    Public Sub Batch_GenGeneratesOnlyTheNamedPages()
+        Dim Project As String = CopySample()
+        Dim Folder As String = Path.GetDirectoryName(Project)
+        Dim p As Process = Launch(NewDataHome(), "/AUTO", Project, "/GEN", "about")
+        Assert.True(p.WaitForExit(90000))
+        Assert.True(File.Exists(Path.Combine(Folder, "about.html")))
+        Assert.False(File.Exists(Path.Combine(Folder, "index.html")))
+    End Sub
+
+    <Fact>
+    Public Sub Batch_MissingProjectSaysSoAndExits()
+        Dim Folder As String = NewFolder()
+        Dim p As Process = Launch(NewDataHome(), "/AUTO", Path.Combine(Folder, "missing.yGen2"))
+        ' The message box is the program's only window; Return answers it.
+        Dim Xdo As Process = Process.Start("xdotool", "search --sync --onlyvisible --name yGen2 key Return")
+        Assert.True(Xdo.WaitForExit(60000))
+        Assert.True(p.WaitForExit(30000))
+        Assert.Empty(Directory.GetFileSystemEntries(Folder))
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithProjectArgumentLoadsIt()
+        Dim Project As String = CopySample()
+        Dim Home As String = NewDataHome()
+        Dim p As Process = Launch(Home, Project)
+        Try
+            Assert.True(WaitFor(Function() AppSettings(Home).Contains("LastLoaded=" & Project), 60))
+        Finally
+            p.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithoutArgumentLoadsLastLoadedElseTheSample()
+        Dim Project As String = CopySample()
+        ' The settings are written unsorted; a load saves them sorted, which shows it happened.
+        Dim Home As String = NewDataHome("LastLoaded=" & Project, "AAA=1")
+        Dim p As Process = Launch(Home)
+        Try
+            Assert.True(WaitFor(Function() AppSettings(Home).StartsWith("AAA=1"), 60))
+            Assert.Contains("LastLoaded=" & Project, AppSettings(Home))
+        Finally
+            p.Kill()
+        End Try
+
+        Home = NewDataHome()
+        p = Launch(Home)
+        Try
+            Assert.True(WaitFor(Function() AppSettings(Home).Contains("LastLoaded=" & Path.Combine(BinDir, "Sample", "Sample.yGen2")), 60))
+        Finally
+            p.Kill()
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,208 @@
+Imports System.Reflection
+Imports System.Threading
+Imports LibSpacejockWin.Globals
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs window work on one thread with its own message loop, as the program's own thread would,
+''' and answers the modal dialogs that the code under test opens.
+''' </summary>
+Public Module Ui
+    Private Host As Form
+    Private ReadOnly Answers As New Queue(Of String)
+    Private WithEvents Answerer As System.Windows.Forms.Timer
+    Public ReadOnly Seen As New List(Of String)
+
+    Private Sub Start()
+        If Host IsNot Nothing Then Exit Sub
+        Dim Ready As New ManualResetEvent(False)
+        Dim T As New Thread(Sub()
+                                Host = New Form
+                                Dim h = Host.Handle
+                                Answerer = New System.Windows.Forms.Timer With {.Interval = 150, .Enabled = True}
+                                Ready.Set()
+                                Application.Run()
+                            End Sub)
+        T.SetApartmentState(ApartmentState.STA)
+        T.IsBackground = True
+        T.Start()
+        Ready.WaitOne()
+    End Sub
+
+    ''' <summary>
+    ''' Runs Action on the window thread and passes back its exception.
+    ''' </summary>
+    Public Sub Run(Action As Action)
+        Start()
+        Dim Failure As Exception = Nothing
+        Host.Invoke(Sub()
+                        Try
+                            Action()
+                        Catch ex As Exception
+                            Failure = ex
+                        End Try
+                    End Sub)
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
+    End Sub
+
+    ''' <summary>
+    ''' Queues the buttons to press, in order, on the next modal dialogs.
+    ''' </summary>
+    Public Sub Answer(ParamArray Buttons() As String)
+        SyncLock Answers
+            For Each b As String In Buttons
+                Answers.Enqueue(b)
+            Next
+        End SyncLock
+    End Sub
+
+    Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.Modal AndAlso f.Visible Then
+                Dim Btn As String = "OK"
+                SyncLock Answers
+                    If Answers.Count > 0 Then Btn = Answers.Dequeue()
+                End SyncLock
+                ' The message of a message box is a private field of its form, not a control.
+                Dim Texts = f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
+                Seen.Add(f.Text & ": " & String.Join(" ", Texts.Concat(AllControls(f).Select(Function(c) c.Text))))
+                Dim Target = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Btn)
+                If Target IsNot Nothing Then
+                    Target.PerformClick()
+                Else
+                    f.DialogResult = DialogResult.Cancel
+                End If
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    Public Function AllControls(Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+End Module
+
+
+''' <summary>
+''' A private folder for each test run: app data under XDG_DATA_HOME, a recording xdg-open first
+''' on PATH, and fresh copies of the bundled sample project.
+''' </summary>
+Public Module Env
+    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "ygen2tests-" & Process.GetCurrentProcess().Id)
+    Public ReadOnly BinDir As String = AppDomain.CurrentDomain.BaseDirectory
+    Public ReadOnly OpenedLog As String = Path.Combine(Root, "opened.txt")
+    Public ReadOnly DataHome As String = Path.Combine(Root, "data")
+    Private Count As Integer
+
+    Sub New()
+        Dim Bin As String = Path.Combine(Root, "bin")
+        Directory.CreateDirectory(Bin)
+        File.WriteAllText(Path.Combine(Bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & OpenedLog & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(Bin, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", DataHome)
+        WriteAppSettings(cSpecialFolders.LocalAppFolderNoVersion())
+    End Sub
+
+    ''' <summary>
+    ''' App settings that keep the start-up update check off the network.
+    ''' </summary>
+    Public Sub WriteAppSettings(Folder As String, ParamArray Lines() As String)
+        Directory.CreateDirectory(Folder)
+        File.WriteAllLines(Path.Combine(Folder, "yGen.ini"), {"NoAutoUpdateCheck=True", "UpdateBaseURL=http://127.0.0.1:9/"}.Concat(Lines))
+    End Sub
+
+    Public Function NewFolder() As String
+        Count += 1
+        Dim Folder As String = Path.Combine(Root, "t" & Count)
+        Directory.CreateDirectory(Folder)
+        Return Folder
+    End Function
+
+    ''' <summary>
+    ''' A fresh copy of the bundled sample; returns its project file.
+    ''' </summary>
+    Public Function CopySample() As String
+        Dim Dest As String = NewFolder()
+        For Each f As String In Directory.GetFiles(Path.Combine(BinDir, "Sample"), "*", SearchOption.AllDirectories)
+            Dim Target As String = Path.Combine(Dest, f.Substring(Path.Combine(BinDir, "Sample").Length + 1))
+            Directory.CreateDirectory(Path.GetDirectoryName(Target))
+            File.Copy(f, Target)
+        Next
+        Return Path.Combine(Dest, "Sample.yGen2")
+    End Function
+
+    ''' <summary>
+    ''' What the recording xdg-open has been given since the last call.
+    ''' </summary>
+    Public Function Opened() As String
+        Dim Until As Date = Now.AddSeconds(5)
+        Do Until File.Exists(OpenedLog) OrElse Now > Until
+            Threading.Thread.Sleep(50)
+        Loop
+        If Not File.Exists(OpenedLog) Then Return ""
+        Threading.Thread.Sleep(100)
+        Dim Text As String = File.ReadAllText(OpenedLog)
+        File.Delete(OpenedLog)
+        Return Text
+    End Function
+
+    Public Function Read(Folder As String, Name As String) As String
+        Return File.ReadAllText(Path.Combine(Folder, Name))
+    End Function
+End Module
+
+''' <summary>
+''' Opens the main window as the program does and reaches its handlers and private methods.
+''' </summary>
+Public Module Prog
+    Friend Function Open(Project As String) As frmMain
+        Dim f As frmMain = Nothing
+        Ui.Run(Sub()
+                   f = New frmMain
+                   f.Show()
+                   If Project <> "" Then
+                       ProjectFile = Project
+                       CallPrivate(f, "LoadProject")
+                   End If
+               End Sub)
+        Return f
+    End Function
+
+    Friend Sub Close(f As Form)
+        Ui.Run(Sub() f.Dispose())
+    End Sub
+
+    Public Function CallPrivate(Target As Object, Name As String, ParamArray Args() As Object) As Object
+        Dim m = Target.GetType().GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Try
+            Return m.Invoke(Target, Args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Raises the Click event of a control or menu item, so its Handles clauses run.
+    ''' </summary>
+    Public Sub Click(Item As Object)
+        Ui.Run(Sub()
+                   Dim m = Item.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing)
+                   m.Invoke(Item, {EventArgs.Empty})
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Selects only the listed rows of the template list and focuses the first.
+    ''' </summary>
+    Friend Sub SelectRows(f As frmMain, ParamArray Keys() As String)
+        Ui.Run(Sub()
+                   f.ListFiles.DeselectAll(False)
+                   For Each k As String In Keys
+                       f.ListFiles.FocusRowByKey(k, True)
+                   Next
+                   f.ListFiles.FocusRowByKey(Keys(0), True)
+               End Sub)
+    End Sub
+End Module
