@@ -36,8 +36,12 @@ Public Class StartTests
     Public Sub Batch_GeneratesEveryPageAndExits()
         Dim Project As String = CopySample()
         Dim Folder As String = Path.GetDirectoryName(Project)
-        Dim p As Process = Launch(NewDataHome(), "/AUTO", Project)
+        Dim Home As String = NewDataHome("Main_Left=40", "Main_Top=30", "Main_Width=901", "Main_Height=701")
+        Dim p As Process = Launch(Home, "/AUTO", Project)
         Assert.True(p.WaitForExit(90000))
+        ' The placement read at the start is stored again on the way out, and the log is written.
+        Assert.Contains("Main_Width=901", AppSettings(Home))
+        Assert.Contains("Program startup", Read(Path.Combine(Home, "yGen2"), "log.txt"))
         Dim Index As String = Read(Folder, "index.html")
         Assert.Contains("<title>Welcome - The Sample Site</title>", Index)
         Assert.Contains("<h1>Welcome</h1>", Index)
