@@ -110,9 +110,9 @@ Partial Friend Class frmMain
 		' Cancelling the file dialog uploads nothing.
 		If sFile <> "" Then
 			cCollection.Add(sFile, "", Nothing, Nothing)
-			' Any path containing "images\" (case-insensitive) is uploaded to the remote "images/"
-			' folder. Everything else goes to the root.
-			If InStr(1, sFile, "images\", CompareMethod.Text) Then
+			' Any path containing an "images" folder (case-insensitive) is uploaded to the remote
+			' "images/" folder. Everything else goes to the root.
+			If InStr(1, sFile, "images" & IO.Path.DirectorySeparatorChar, CompareMethod.Text) Then
 				DoUpload(cCollection, "images/", asAscii)
 			Else
 				DoUpload(cCollection, "", asAscii)
