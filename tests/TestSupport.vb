@@ -57,6 +57,25 @@ Public Module Ui
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' Hands the next modal form to Fill, which fills it in and accepts it; the answerer waits
+    ''' meanwhile.
+    ''' </summary>
+    Public Sub OnNextDialog(Fill As Action(Of Form))
+        Run(Sub()
+                Answerer.Enabled = False
+                Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler T.Tick, Sub()
+                                       Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                       If d Is Nothing Then Exit Sub
+                                       T.Dispose()
+                                       Fill(d)
+                                       Answerer.Enabled = True
+                                   End Sub
+                T.Start()
+            End Sub)
+    End Sub
+
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal AndAlso f.Visible Then

@@ -43,30 +43,10 @@ Public Class UploadTests
     End Function
 
     ''' <summary>
-    ''' Fills and accepts the next modal form. The harness's own answerer is held meanwhile, so
-    ''' that it does not answer the form first.
-    ''' </summary>
-    Private Shared Sub OnNextDialog(Fill As Action(Of Form))
-        Dim Answerer = CType(GetType(Ui).GetField("_Answerer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), System.Windows.Forms.Timer)
-        Ui.Run(Sub()
-                   Answerer.Enabled = False
-                   Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
-                   AddHandler T.Tick, Sub()
-                                          Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                          If d Is Nothing Then Exit Sub
-                                          T.Dispose()
-                                          Fill(d)
-                                          Answerer.Enabled = True
-                                      End Sub
-                   T.Start()
-               End Sub)
-    End Sub
-
-    ''' <summary>
     ''' Answers the next file dialog with Names typed into its file name box, then Open.
     ''' </summary>
     Private Shared Sub PickFiles(Names As String)
-        OnNextDialog(Sub(d)
+        Ui.OnNextDialog(Sub(d)
                          Ui.AllControls(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Names
                          Ui.AllControls(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
                      End Sub)
@@ -221,7 +201,7 @@ Public Class UploadTests
     <Fact>
     Public Sub Settings_FtpFieldsSavedThroughTheDialogLetTheUploadLogIn()
         Open("FTPLoginName=", "FTPPassword3=", "FTPPort=", "FTPPath=", "BaseURL=")
-        OnNextDialog(Sub(d)
+        Ui.OnNextDialog(Sub(d)
                          Dim s = DirectCast(d, frmSettings)
                          s.txtFTPLoginName.Text = FtpServer.User
                          s.txtFTPPassword.Text = FtpServer.Pass
