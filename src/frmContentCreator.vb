@@ -7,7 +7,7 @@ Friend Class frmContentCreator
 	Dim SuppressChange As Boolean
 	Dim CurrentCCNumber As Integer
 	
-	Private Sub cmdChooseTags_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmdChooseTags_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdChooseTags.Click
 		
 		Dim _frmPickTags As New frmPickTags()
 		_frmPickTags.ShowDialog()
@@ -82,7 +82,7 @@ Friend Class frmContentCreator
 		For i = 0 To UBound(sTags)
 			sTag = Trim(sTags(i))
 			If sTag <> "" Then
-				cProject.DeleteFromSetByValue("TAGS_", sTag)
+				cProject.DeleteFromSetByValue("TAGS", sTag)
 				cProject.AddToSet("TAGS", sTag)
 			End If
 		Next i
@@ -99,7 +99,7 @@ Friend Class frmContentCreator
 		
 		cFile.LoadTextFile(IO.Path.Combine(sPath, txtSourceTemplate.Text), sSource, False)
 		
-		sExt = cProject.sGet("Ext_" & txtSourceTemplate.Text, cProject.sGet("Extension", ".html"))
+		sExt = cProject.sGet("Ext_" & cFile.FileWithoutExt(txtSourceTemplate.Text), cProject.sGet("Extension", ".html"))
 		
 		' This rewrites the title box itself, so ReplaceVars picks up the changed title.
 		txtTitle.Text = Replace(txtTitle.Text, Chr(34), "'")
@@ -141,7 +141,7 @@ Friend Class frmContentCreator
 	End Sub
 	
 	
-	Private Sub cmdNow_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmdNow_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNow.Click
 		
 		txtDate.Text = Format(Now, "dd MMMM, yyyy")
 	End Sub
@@ -161,6 +161,10 @@ Friend Class frmContentCreator
 	
 	Private Sub FillCombo()
 		Dim i As Integer
+		' Cleared first so that New Set does not list the sets again; the change handler stays out.
+		SuppressChange = True
+		Combo1.Items.Clear()
+		SuppressChange = False
 		For i = 1 To cProject.SetCount("CC")
 			Combo1.Items.Add(cProject.sGet("CC_" & i, "CC" & i))
 		Next 

@@ -22,10 +22,10 @@ Public Class frmContentLineEdit
     End Sub
 
     Private Sub cmdEditOuter_Click(sender As Object, e As EventArgs) Handles cmdEditOuter.Click
-        cFile.RunFile(Me.txtOuterTemplate.Text)
+        cFile.RunFile(IO.Path.Combine(cPaths.ProjectPath(), "ContentCreator", Me.txtOuterTemplate.Text))
     End Sub
 
     Private Sub cmdEditInner_Click(sender As Object, e As EventArgs) Handles cmdEditInner.Click
-        cFile.RunFile(Me.txtInnerTemplate.Text)
+        cFile.RunFile(IO.Path.Combine(cPaths.ProjectPath(), "ContentCreator", Me.txtInnerTemplate.Text))
     End Sub
 End Class

@@ -242,10 +242,10 @@ Partial Friend Class frmMain
         sThisFilter = Split(sTags(d), ",")
 
         ' j is the cutoff index. Items are sorted oldest first and read from the end, so with 10
-        ' items and a limit of 3, j = 7 and items 10, 9 and 8 are used. While j is 1 the cutoff
-        ' never fires, which is how -1 means every item.
+        ' items and a limit of 3, j = 7 and items 10, 9 and 8 are used. While j is 0 or less the
+        ' cutoff never fires, which is how -1 means every item.
         If iCountLimit(d) = -1 Then
-          j = 1
+          j = 0
         Else
           j = cNewsList1.Count - iCountLimit(d)
         End If
@@ -253,7 +253,7 @@ Partial Friend Class frmMain
         ' Reading from the end lists stories newest first in the output.
         For i = cNewsList1.Count To 1 Step -1
 
-          If i <= j And j <> 1 Then
+          If i <= j Then
             Exit For
           End If
 

@@ -37,6 +37,7 @@ Partial Class frmPickTags
         '
         Me.cmdExit.BackColor = System.Drawing.SystemColors.Control
         Me.cmdExit.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmdExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdExit.Font = New System.Drawing.Font("Segoe UI", 12.0!)
         Me.cmdExit.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cmdExit.Location = New System.Drawing.Point(24, 452)
@@ -52,6 +53,7 @@ Partial Class frmPickTags
         '
         Me.cmdOK.BackColor = System.Drawing.SystemColors.Control
         Me.cmdOK.Cursor = System.Windows.Forms.Cursors.Default
+        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.cmdOK.Font = New System.Drawing.Font("Segoe UI", 12.0!)
         Me.cmdOK.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cmdOK.Location = New System.Drawing.Point(231, 452)

@@ -35,7 +35,7 @@ Friend Class frmPickTags
         Dim cnt As Short
         Dim data As String
         ' Tags are stored under TAGS_1 up to the saved count, and blank entries are skipped.
-        For cnt = 1 To cProject.SetCount("TAGS_")
+        For cnt = 1 To cProject.SetCount("TAGS")
             data = cProject.RetrieveWithDefault("TAGS_" & cnt, "")
             If data <> "" Then
                 List1.Items.Add(data)
