@@ -304,7 +304,7 @@ Partial Friend Class frmMain
 
         ' The web filename is taken before compiling. Generate(True) compiles the selected items,
         ' so the focused page is rebuilt only if it is also selected.
-        FileToPreview = cGen.BuildWebFilename(ListFiles.FocusedItem.Text)
+        FileToPreview = cGen.BuildWebFilename(cFile.FileOnly(ListFiles.FocusedItem.Tag))
         Generate(True)
 
         cFile.RunFile(FileToPreview)

@@ -516,7 +516,7 @@ Public Class clsGen
 		Filename = cFile.FileWithoutExt(Filename)
 		' The per-template key is "Ext_" plus the bare name, so "index.tpl" looks up "Ext_index"
 		' and falls back to the project "Extension" setting, default ".html".
-		CompiledExtension = cProject.sGet("Ext_" & cFile.FileWithoutExt(Filename), Ext)
+		CompiledExtension = cProject.sGet("Ext_" & Filename, Ext)
 	End Function
 	'===========================================================================
 	Public Function CompiledFilename(TemplateFilename As String) As String

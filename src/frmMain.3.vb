@@ -62,7 +62,7 @@ Partial Friend Class frmMain
 				Tags = ExtractTagsFromTemplateContent(Html)
 				' A file with no keyword declaration gets a new one at the top, followed by a
 				' blank line.
-				If Kwds.Length = 0 Then
+				If Kwds.Length = 0 And InStr(Html, modSubs.MakeVarDec("pagekeywords"), CompareMethod.Text) = 0 Then
                     Html = modSubs.MakeVarDec("pagekeywords", NewKwds) & vbLf & vbLf & Html
                     AnyChanges = True
                 ElseIf Kwds <> NewKwds Then

@@ -256,7 +256,7 @@ L0:
         Ans = ""
         ' A focused item in ListFiles is required here. If the page has not been built yet, it is
         ' generated first.
-        FileToLoad = cGen.BuildWebFilename(ListFiles.FocusedItem.Text)
+        FileToLoad = cGen.BuildWebFilename(cFile.FileOnly(ListFiles.FocusedItem.Tag))
         If Not cFile.FileExists(FileToLoad) Then
             Generate(True)
         End If

@@ -232,8 +232,11 @@ Namespace LibSpacejock
             Return Regex.Replace(Text, "(\r?\n)(\r?\n)+", "$1")
         End Function
 
+        ''' <summary>
+        ''' Nothing, as the Replace function gives for empty text, reads as "".
+        ''' </summary>
         Public Function EatJunkFromBothEnds(Text As String) As String
-            Return Text.Trim(" "c, vbTab(0), vbCr(0), vbLf(0))
+            Return If(Text, "").Trim(" "c, vbTab(0), vbCr(0), vbLf(0))
         End Function
 
         Public Sub CRLFToSpaces(ByRef Text As String)

@@ -31,9 +31,13 @@ Namespace LibSpacejock
             File.WriteAllLines(Filename, Lines)
         End Sub
 
+        ''' <summary>
+        ''' An empty stored value reads as the default, as for the other types: the program stores
+        ''' an empty box (such as a page's extension) and reads it back with a default.
+        ''' </summary>
         Public Function sGet(Key As String, DefaultValue As String) As String
             Dim s As String = Nothing
-            If Values.TryGetValue(Key, s) Then Return s
+            If Values.TryGetValue(Key, s) AndAlso s <> "" Then Return s
             Return DefaultValue
         End Function
 
