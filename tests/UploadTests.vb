@@ -57,8 +57,8 @@ Public Class UploadTests
         Open()
         Prog.Click(f.cmdGenAll)
         Prog.Click(f.cmdUploadAll)
-        For Each Page In {"index.html", "about.html"}
-            Assert.Equal(Read(Folder, Page).Replace(vbCr, ""), Server.Read("site/" & Page))
+        For Each PageName As String In {"index.html", "about.html"}
+            Assert.Equal(Read(Folder, PageName).Replace(vbCr, ""), Server.Read("site/" & PageName))
         Next
         Assert.Equal("Remember to upload your images, css files, etc.", Status())
     End Sub
