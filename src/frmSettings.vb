@@ -67,11 +67,15 @@ Friend Class frmSettings
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		
-		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+		' Mono reports the end of ShowDialog after Me.Hide as UserClosing too; only a close of the
+		' still visible dialog is the user's. Mono re-enables the windows the dialog disabled only
+		' when a DialogResult is set.
+		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Me.Visible Then
 			Cancelled = True
 			Me.Hide
 			System.Windows.Forms.Application.DoEvents
 		End If
+		If Me.DialogResult = System.Windows.Forms.DialogResult.None Then Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		
 		eventArgs.Cancel = Cancel
 	End Sub
