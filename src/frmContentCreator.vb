@@ -26,6 +26,8 @@ Friend Class frmContentCreator
 	Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
 		' The current set is saved before the form is hidden.
 		Savelist(CurrentCCNumber)
+		' A result ends the dialog so that Mono enables the main window again; Hide alone does not.
+		Me.DialogResult = DialogResult.Cancel
 		Me.Hide()
 		System.Windows.Forms.Application.DoEvents()
 		

@@ -41,6 +41,8 @@ Friend Class frmReplace
 	''' </summary>
 	Private Sub cmdQuit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdQuit.Click
 		SaveFormSettings()
+		' A result ends the dialog so that Mono enables the main window again; Hide alone does not.
+		Me.DialogResult = DialogResult.Cancel
         Me.Hide()
 		Application.DoEvents()
 	End Sub

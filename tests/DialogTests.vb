@@ -157,6 +157,8 @@ Public Class DialogTests
                       Prog.Click(cc.cmdRemove)
                       Post(cc.cmdExit)
                   End Sub)
+            ' Exit hides the dialog; the main window must be usable again.
+            Assert.True(f.Enabled)
             Dim Saved As String = Read(Folder, "Sample.yGen2")
             Assert.Contains("CC_2=CC2", Saved)
             Assert.DoesNotContain("CC_3", Saved)
