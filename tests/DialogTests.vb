@@ -11,7 +11,7 @@ Public Class DialogTests
     ''' step that opens or closes a window ends with Post, so that window runs outside the timer.
     ''' </summary>
     Friend Shared Sub Drive(Act As Action, ParamArray Steps() As Action(Of Form))
-        Dim Answerer As Timer = GetType(Ui).GetField("_Answerer", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim Answerer As Timer = Ui.Answerer
         Dim Todo As New Queue(Of Action(Of Form))(Steps)
         Dim Last As Form = Nothing
         Dim Failure As Exception = Nothing

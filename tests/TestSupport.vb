@@ -11,7 +11,7 @@ Imports LibSpacejockWin.Globals
 Public Module Ui
     Private Host As Form
     Private ReadOnly Answers As New Queue(Of String)
-    Private WithEvents Answerer As System.Windows.Forms.Timer
+    Public WithEvents Answerer As System.Windows.Forms.Timer
     Public ReadOnly Seen As New List(Of String)
 
     Private Sub Start()
