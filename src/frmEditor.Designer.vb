@@ -6,6 +6,8 @@ Partial Class frmEditor
 		MyBase.New()
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
+		' Mono sizes an auto-sized tool strip panel to one row, which hides the second top tool strip.
+		If Type.GetType("Mono.Runtime") IsNot Nothing Then ToolStripContainer1.TopToolStripPanel.AutoSize = False
 	End Sub
 	'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

@@ -565,7 +565,7 @@ Friend Class frmEditor
         ' IncludeColour, IncludeIfColour, IncludeNotColour and CSSColour must stay distinct; if
         ' two were equal, the earlier branch would always win.
         If txtMain.SelectionColor() = IncludeColour Then
-            Loc = InStrRev(txtMain.Text, "[", txtMain.SelectionStart)
+            Loc = InStrRev(txtMain.Text, "[", txtMain.SelectionStart + 1)
             Loc2 = InStr(Loc, txtMain.Text, "]")
             txtMain.SelectionLength = 0
             If Loc <> 0 And Loc2 <> 0 Then
@@ -591,7 +591,7 @@ Friend Class frmEditor
             End If
 
         ElseIf txtMain.SelectionColor() = IncludeIfColour Then
-            Loc = InStrRev(txtMain.Text, "[", txtMain.SelectionStart)
+            Loc = InStrRev(txtMain.Text, "[", txtMain.SelectionStart + 1)
             Loc2 = InStr(Loc, txtMain.Text, "]")
             txtMain.SelectionLength = 0
             If Loc <> 0 And Loc2 <> 0 Then
@@ -627,7 +627,7 @@ Friend Class frmEditor
             End If
 
         ElseIf txtMain.SelectionColor() = IncludeNotColour Then
-            Loc = InStrRev(txtMain.Text, "[", txtMain.SelectionStart)
+            Loc = InStrRev(txtMain.Text, "[", txtMain.SelectionStart + 1)
             Loc2 = InStr(Loc, txtMain.Text, "]")
             txtMain.SelectionLength = 0
             If Loc <> 0 And Loc2 <> 0 Then
@@ -719,7 +719,7 @@ Friend Class frmEditor
 
     End Sub
 
-    Private Sub txtColour_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub txtColour_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles tsbColour.Click
 
         ColorDialog1.AllowFullOpen = True
         If ColorDialog1.ShowDialog() = DialogResult.OK Then
@@ -727,7 +727,7 @@ Friend Class frmEditor
 
             Dim strColour As String
 
-            strColour = "#" & Hex(newcol.R) & Hex(newcol.G) & Hex(newcol.B)
+            strColour = "#" & newcol.R.ToString("X2") & newcol.G.ToString("X2") & newcol.B.ToString("X2")
             txtMain.SelectedText = "<font color = '" & strColour & "'>" & txtMain.SelectedText & "</font>"
 
             txtMain.Focus()
@@ -1147,7 +1147,7 @@ Friend Class frmEditor
 
         Try
             ' The string is split into three equal parts, one per channel. A 3-digit value has
-            ' each digit padded with a leading 0, so "F80" gives 0F, 08, 00, i.e. RGB(15, 8, 0).
+            ' each digit doubled, as in HTML, so "F80" gives FF, 88, 00, i.e. RGB(255, 136, 0).
             ' "FF8000" gives RGB(255, 128, 0).
             BitLen = Colourstring.Length \ 3
             RedHex = Colourstring.Substring(0, BitLen)
@@ -1155,9 +1155,9 @@ Friend Class frmEditor
             BlueHex = Colourstring.Substring(BitLen * 2, BitLen)
 
             If BitLen = 1 Then
-                RedHex = "0" & RedHex
-                GreenHex = "0" & GreenHex
-                BlueHex = "0" & BlueHex
+                RedHex = RedHex & RedHex
+                GreenHex = GreenHex & GreenHex
+                BlueHex = BlueHex & BlueHex
             End If
 
             RedInt = CInt("&H" & RedHex)

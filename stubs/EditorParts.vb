@@ -14,7 +14,7 @@ Namespace LibSpacejockControls
     ''' Stand-in: a RichTextBox whose Undo and Redo step through snapshots of Text. A snapshot is
     ''' taken whenever Text really changes through editing, so recolouring (assigning Rtf, or
     ''' SelectionColor) records nothing. Assigning Text in code starts a fresh history. Rtf read
-    ''' under Mono is trimmed so that a trip through Rtf leaves Text as it was.
+    ''' under Mono is written by this class so that a trip through Rtf leaves Text as it was.
     ''' </summary>
     Public Class RichTextBoxUndo
         Inherits RichTextBox
@@ -48,22 +48,116 @@ Namespace LibSpacejockControls
         ''' <summary>Recolouring through Rtf keeps the history; only the baseline is refreshed.</summary>
         Public Shadows Property Rtf As String
             Get
-                Dim Value As String = MyBase.Rtf
-                ' Mono writes one \par more than there are line breaks, so every trip through Rtf
-                ' would add a newline; that last \par is dropped.
-                If IsMono AndAlso Value IsNot Nothing Then
-                    Dim At As Integer = Value.LastIndexOf("\par")
-                    If At >= 0 AndAlso Value.Substring(At + 4).Trim(" "c, ControlChars.Cr, ControlChars.Lf, "}"c) = "" Then
-                        Value = Value.Remove(At, 4)
-                    End If
-                End If
-                Return Value
+                If IsMono Then Return MonoRtf()
+                Return MyBase.Rtf
             End Get
             Set(value As String)
                 SetQuietly(Sub() MyBase.Rtf = value)
                 LastText = MyBase.Text
             End Set
         End Property
+
+        ''' <summary>
+        ''' Mono's RTF writer loses text: it escapes \ { } only near the start of each run, writes a
+        ''' character above FF as \' and its hex code, and adds a \par after the last line; it also
+        ''' drops the colour of a one-character run. The RTF is written here instead, a character
+        ''' at a time, with the colours and bold, italic and underline that Mono reads back.
+        ''' </summary>
+        Private Function MonoRtf() As String
+            Dim Text As String = MyBase.Text
+            Dim SelStart As Integer = SelectionStart, SelLen As Integer = SelectionLength
+            Dim Colours As New List(Of Integer)
+            Dim Body As New System.Text.StringBuilder
+            Dim Colour As Integer = 0, Style As FontStyle = FontStyle.Regular
+            For i As Integer = 0 To Text.Length - 1
+                Me.Select(i, 1)
+                Dim C As Integer = MyBase.SelectionColor.ToArgb()
+                Dim S As FontStyle = If(MyBase.SelectionFont Is Nothing, Style, MyBase.SelectionFont.Style)
+                If i = 0 OrElse C <> Colour Then
+                    If Not Colours.Contains(C) Then Colours.Add(C)
+                    Body.Append("\cf").Append(Colours.IndexOf(C) + 1).Append(" "c)
+                    Colour = C
+                End If
+                For Each Flag In {(FontStyle.Bold, "\b"), (FontStyle.Italic, "\i"), (FontStyle.Underline, "\ul")}
+                    If (S And Flag.Item1) <> (Style And Flag.Item1) Then Body.Append(Flag.Item2).Append(If((S And Flag.Item1) = 0, "0 ", " "))
+                Next
+                Style = S
+                Dim Ch As Char = Text(i)
+                If Ch = ControlChars.Lf Then
+                    Body.Append("\par").Append(ControlChars.Lf)
+                ElseIf "\{}".IndexOf(Ch) >= 0 Then
+                    Body.Append("\"c).Append(Ch)
+                ElseIf AscW(Ch) > &H7F Then
+                    Body.Append("\u").Append(AscW(Ch) - If(AscW(Ch) > &H7FFF, &H10000, 0)).Append("?"c)
+                Else
+                    Body.Append(Ch)
+                End If
+            Next
+            Me.Select(SelStart, SelLen)
+            Dim Out As New System.Text.StringBuilder("{\rtf1\ansi\deff0{\fonttbl{\f0\fnil " & Font.Name & ";}}{\colortbl ;")
+            For Each C As Integer In Colours
+                Dim Col As Color = Color.FromArgb(C)
+                Out.Append("\red").Append(Col.R).Append("\green").Append(Col.G).Append("\blue").Append(Col.B).Append(";"c)
+            Next
+            Out.Append("}\pard\f0\fs").Append(CInt(Font.SizeInPoints * 2)).Append(" "c).Append(Body).Append("}"c)
+            Return Out.ToString()
+        End Function
+
+        ''' <summary>
+        ''' Mono applies a font or colour given before the handle exists to the whole text when the
+        ''' handle is made, wiping colours set before the box was first shown; they are put back.
+        ''' </summary>
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            Dim Saved As String = If(IsMono, Rtf, Nothing)
+            Dim SelStart As Integer = SelectionStart, SelLen As Integer = SelectionLength
+            MyBase.OnHandleCreated(e)
+            If Saved Is Nothing Then Exit Sub
+            Rtf = Saved
+            Me.Select(SelStart, SelLen)
+        End Sub
+
+        ''' <summary>
+        ''' Windows gives the selection's colour as the named colour of the same value, so it
+        ''' compares equal to Color.DarkRed and the like; Mono gives the bare value, which does not.
+        ''' </summary>
+        Public Shadows Property SelectionColor As Color
+            Get
+                Dim Value As Color = MyBase.SelectionColor
+                If Value.IsEmpty OrElse Value.IsKnownColor Then Return Value
+                For Each Known As KnownColor In [Enum].GetValues(GetType(KnownColor))
+                    Dim Named As Color = Color.FromKnownColor(Known)
+                    If Not Named.IsSystemColor AndAlso Named.ToArgb() = Value.ToArgb() Then Return Named
+                Next
+                Return Value
+            End Get
+            Set(value As Color)
+                MyBase.SelectionColor = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' As on Windows, a click gives the box the keyboard (Mono without a window manager leaves
+        ''' it nowhere after a modal dialog), and a double-click selects the word under the
+        ''' pointer, letters and digits (else the one character), where Mono would select
+        ''' everything between spaces.
+        ''' </summary>
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            If IsMono AndAlso Not Focused Then Focus()
+            MyBase.OnMouseDown(e)
+            If Not IsMono OrElse e.Clicks < 2 OrElse TextLength = 0 Then Exit Sub
+            Dim Text As String = MyBase.Text
+            Dim At As Integer = Math.Min(GetCharIndexFromPosition(e.Location), Text.Length - 1)
+            Dim First As Integer = At, Last As Integer = At
+            If Char.IsLetterOrDigit(Text(At)) Then
+                Do While First > 0 AndAlso Char.IsLetterOrDigit(Text(First - 1))
+                    First -= 1
+                Loop
+                Do While Last < Text.Length - 1 AndAlso Char.IsLetterOrDigit(Text(Last + 1))
+                    Last += 1
+                Loop
+            End If
+            Me.Select(First, Last - First + 1)
+        End Sub
 
         Public Shadows Sub Undo()
             If UndoStack Is Nothing OrElse UndoStack.Count = 0 Then Exit Sub
