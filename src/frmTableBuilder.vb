@@ -2,6 +2,8 @@ Friend Class frmTableBuilder
     Public Cancelled As Boolean
     Public TableString As String
     Private Sub cmdCancel_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdCancel.Click
+        ' A result ends the dialog so that Mono enables the editor again; Hide alone does not.
+        Me.DialogResult = DialogResult.Cancel
         Me.Hide()
         Application.DoEvents()
     End Sub
@@ -9,6 +11,7 @@ Friend Class frmTableBuilder
         Cancelled = False
         BuildTableString()
         ' Hiding keeps the form alive so the caller can read TableString and Cancelled.
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
         Application.DoEvents()
     End Sub

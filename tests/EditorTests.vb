@@ -90,23 +90,8 @@ Public Class EditorTests
 
     ''' <summary>Runs Action while Drive answers the modal dialog it opens, in place of Ui.Answer.</summary>
     Private Shared Sub WithDialog(Drive As Action(Of Form), Action As Action)
-        Dim Answerer As Timer = GetType(Ui).GetField("_Answerer", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Ui.Run(Sub()
-                   Answerer.Enabled = False
-                   Dim T As New Timer With {.Interval = 50, .Enabled = True}
-                   AddHandler T.Tick, Sub()
-                                          Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                          If d Is Nothing Then Exit Sub
-                                          T.Stop()
-                                          Drive(d)
-                                      End Sub
-                   Try
-                       Action()
-                   Finally
-                       T.Dispose()
-                       Answerer.Enabled = True
-                   End Try
-               End Sub)
+        Ui.OnNextDialog(Drive)
+        Ui.Run(Action)
     End Sub
 
     <Fact>
@@ -163,6 +148,8 @@ Public Class EditorTests
         Prog.Click(Ed.TableWizardToolStripMenuItem)
         Assert.Contains("<div Class='divTable' ", Txt(Ed))
         Assert.Contains("<div Class='divTableRow'></div>", Txt(Ed))
+        ' The wizard hides itself; the editor must be usable again.
+        Assert.True(Ed.Enabled)
     End Sub
 
     <Fact>
