@@ -24,6 +24,7 @@ Partial Friend Class frmMain
         Dim keyword As String = InputBox("Enter the keyword you want to delete:", "Delete Keyword", "KW").Trim
         ' An empty or all-blank entry, or pressing Cancel, leaves every file untouched.
         If keyword.Length = 0 Then Exit Sub
+        tspProgress.Maximum = ListFiles.SelectedItems.Count
         'step through all selected templates
         For Each clr In ListFiles.SelectedItems
             cnt = cnt + 1
@@ -34,6 +35,8 @@ Partial Friend Class frmMain
             ContentPart = ExtractVariableFromTemplateContent(fc, "pagekeywords")
             'remove all keywords
             ndx = fc.IndexOf(MakeVarDec("pagekeywords"), StringComparison.OrdinalIgnoreCase)
+            ' Templates without the declaration are skipped, as when adding keywords.
+            If ndx < 0 Then Continue For
             fc = cHtml.StripBetweenTagsF(fc, MakeVarDec("pagekeywords"), "]")
             'add existing keywords to collection
             tc = New clsCollection(Of String)
