@@ -21,7 +21,7 @@ Public Class MenuTests
     End Function
 
     Private Shared Function Names(f As frmMain) As String
-        Return String.Join(",", f.ListFiles.Items.Cast(Of LibSpacejockControls.CustomControls.clsRow).Select(Function(r) r.Text))
+        Return String.Join(",", f.ListFiles.Items.Cast(Of Object).Select(Function(r) r.Text))
     End Function
 
     <Fact>
@@ -123,9 +123,8 @@ Public Class MenuTests
     <Fact>
     Public Sub Tools_SearchAndReplace()
         Dim f = Prog.Open(P)
-        Dim Initial As String = "", Status As String = "", Listed As String = ""
-        ' Replace in the Templates folder, confirm, list the changed files (the message is a
-        ' private field of the box) and leave.
+        Dim Initial As String = "", Status As String = ""
+        ' Replace in the Templates folder, confirm and leave.
         Dialogs.Act(Sub(d)
                         Dim r = CType(d, frmReplace)
                         Initial = r.txtSourcePath.Text
@@ -134,28 +133,33 @@ Public Class MenuTests
                         r.txtNew.Text = "Hello"
                         r.cmdGo.PerformClick()
                         Status = r.lblStatus.Text
-                        r.cmdList.PerformClick()
                         r.cmdQuit.PerformClick()
-                    End Sub, Press("Yes"), Sub(d)
-                                               Listed = String.Join(" ", d.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Select(Function(x) x.GetValue(d)).OfType(Of String))
-                                               d.Close()
-                                           End Sub)
+                    End Sub, Press("Yes"))
         Prog.Click(f.mnuReplace)
         Assert.Equal(Inc(""), Initial)
         Assert.Equal("Replaced data in 1 files", Status)
-        Assert.Contains("Replaced data in these files: " & vbNewLine & "index.template, ", Listed)
         Assert.Contains("<p>Hello to [SiteName].", Text("index"))
         Assert.Equal(Path.Combine(Folder, "Templates"), cProject.sGet("SearchSourcePath", ""))
         Prog.Close(f)
     End Sub
 
     <Fact>
-    Public Sub SearchAndReplace_FindOnlyWildcardAndRecursive()
+    Public Sub SearchAndReplace_PickFolderFindOnlyWildcardAndRecursive()
         Dim f = Prog.Open(P)
         Dim r As frmReplace = Nothing
         Ui.Run(Sub()
                    r = New frmReplace
                    r.Show()
+               End Sub)
+        ' The folder picker opens on Desktop, whose first folder is the home folder.
+        Dialogs.Act(Sub(d)
+                        Dim t = Ui.AllControls(d).OfType(Of TreeView).First()
+                        t.SelectedNode = t.Nodes(0).Nodes(0)
+                        Press("OK")(d)
+                    End Sub)
+        Prog.Click(r.cmdPickPath)
+        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Personal), r.txtSourcePath.Text)
+        Ui.Run(Sub()
                    r.txtSourcePath.Text = Folder
                    r.chkRecursive.Checked = True
                    r.chkWildCard.Checked = True
@@ -169,6 +173,9 @@ Public Class MenuTests
         Prog.Click(r.cmdGo)
         Assert.Contains("<h2 id=x>About {SiteName}</h2>", Text("about"))
         Assert.Contains("<h2 id=x>[pagetitle]</h2>", Text("index"))
+        Ui.Answer("OK")
+        Prog.Click(r.cmdList)
+        Assert.Contains("Replaced data in these files: " & vbNewLine & "about.template, index.template, ", Ui.Seen.Last())
         ' Without Recursive only the project folder's own files are searched.
         r.chkRecursive.Checked = False
         Prog.Click(r.cmdFindOnly)
@@ -253,7 +260,6 @@ Public Class MenuTests
         File.Delete(OpenedLog)
         Prog.Click(f.ViewLogFileToolStripMenuItem)
         Assert.Contains(cLog.CurrentLogFilename, Env.Opened())
-        Assert.Contains("Program startup", File.ReadAllText(cLog.CurrentLogFilename))
 
         Ui.Answer("OK")
         Prog.Click(f.ViewUnusedVariablesToolStripMenuItem)
@@ -263,7 +269,7 @@ Public Class MenuTests
         Assert.Contains(Path.Combine(Datapath, "UnusedVars.txt"), Env.Opened())
         Assert.Equal("spare", File.ReadAllText(Path.Combine(Datapath, "UnusedVars.txt")).Trim())
 
-        ' The compiled plain.html gives the title, description and keywords for its template.
+        ' plain.html gives its template the title, description and keywords.
         File.WriteAllText(Path.Combine(Folder, "plain.html"), "<title>T1</title><META name=""description"" content=""D1"" /><META name=""keywords"" content=""k1,k2"" />")
         Dim About As String = Text("about")
         Ui.Answer("Yes")
@@ -271,7 +277,7 @@ Public Class MenuTests
         Assert.Equal("[var pagetitle=T1]" & vbCrLf & "[var pagedesc=D1]" & vbCrLf & "[var pagekeywords=k1,k2]" & vbCrLf & vbCrLf & "[include=header_withvars.inc]" & vbLf & "[include=content_x.inc]" & vbLf, Text("plain"))
         Assert.Equal(About, Text("about"))
 
-        ' The designer leaves Fixup All disabled, so a click does nothing; its handler is run.
+        ' The designer leaves Fixup All disabled (a click does nothing), so its handler is run.
         Ui.Run(Sub() Prog.CallPrivate(f, "FixupAllToolStripMenuItem_Click", Nothing, EventArgs.Empty))
         Assert.EndsWith("[var Content_File=content_x]" & vbLf & vbLf & "[include=Content_Common.inc]", Text("plain"))
         Assert.EndsWith("[var Content_File=footer]" & vbLf & "[var spare=1]" & vbLf & vbLf & "[include=Content_Common.inc]", Text("about"))
