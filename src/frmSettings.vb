@@ -60,8 +60,8 @@ Friend Class frmSettings
 	End Sub
 	
 	''' <summary>
-	''' Cancel is written back unchanged, so the close still goes ahead; only a user close marks the
-	''' dialog as cancelled.
+	''' Cancel is written back unchanged, so the close still goes ahead; only a user close of the shown
+	''' dialog marks it as cancelled.
 	''' </summary>
 	Private Sub frmSettings_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel

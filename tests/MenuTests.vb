@@ -140,6 +140,8 @@ Public Class MenuTests
         Assert.Equal("Replaced data in 1 files", Status)
         Assert.Contains("<p>Hello to [SiteName].", Text("index"))
         Assert.Equal(Path.Combine(Folder, "Templates"), cProject.sGet("SearchSourcePath", ""))
+        ' Quit hides the dialog; the main window must be usable again.
+        Assert.True(f.Enabled)
         Prog.Close(f)
     End Sub
 

@@ -13,16 +13,12 @@ Friend Module Dialogs
     Private Last As Form
     Private Deadline As Date
 
-    Private Function Answerer() As System.Windows.Forms.Timer
-        Return CType(GetType(Ui).GetProperty("Answerer", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), System.Windows.Forms.Timer)
-    End Function
-
     Sub Act(ParamArray Acts() As Action(Of Form))
         Ui.Run(Sub()
                    Steps.Clear()
                    Deadline = Now.AddSeconds(20)
                    Array.ForEach(Acts, AddressOf Steps.Enqueue)
-                   Answerer.Enabled = False
+                   Ui.Answerer.Enabled = False
                    If Ticker Is Nothing Then Ticker = New System.Windows.Forms.Timer With {.Interval = 30}
                    Ticker.Enabled = True
                End Sub)
@@ -32,7 +28,7 @@ Friend Module Dialogs
         ' Steps that no dialog took in time are dropped, so a failed test cannot stall the next.
         If Now > Deadline Then Steps.Clear()
         Ticker.Enabled = Steps.Count > 0
-        Answerer.Enabled = Not Ticker.Enabled
+        Ui.Answerer.Enabled = Not Ticker.Enabled
         Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
         ' A dialog may stay shown a moment after its step closed it.
         If f Is Nothing OrElse f Is Last OrElse Steps.Count = 0 Then Exit Sub
@@ -41,7 +37,7 @@ Friend Module Dialogs
         Ticker.Enabled = Steps.Count > 0
         ' Posted, so that ticks go on in any dialog the step opens.
         f.BeginInvoke(Sub()
-                          Answerer.Enabled = Not Ticker.Enabled
+                          Ui.Answerer.Enabled = Not Ticker.Enabled
                           a(f)
                       End Sub)
     End Sub

@@ -34,9 +34,9 @@ Public Class VersionFileTests
                       Assert.Equal({"old.inc", "V/old.tpl", "V/current.txt", True}, Grid.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))
                       Grid.Rows.RemoveAt(0)
                       Grid.Rows.Add("version.inc", "V/version.tpl", "V/current.txt", False)
-                      Press(x, "Save")
+                      DialogTests.Press(x, "Save")
                   End Sub,
-                  Sub(s) Press(s, "OK"))
+                  Sub(s) DialogTests.Press(s, "OK"))
             Assert.Equal("version.inc,V/version.tpl,V/current.txt,False" & vbCrLf, Read(Folder, "IniFiles.txt"))
             Prog.Click(f.cmdGenAll)
             Assert.Equal("v2.5.1 on Mar 05, 2024: Faster", Read(Folder, "Includes/version.inc"))
