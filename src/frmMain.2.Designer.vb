@@ -577,7 +577,6 @@ Partial Class frmMain
         '
         'FixupAllToolStripMenuItem
         '
-        Me.FixupAllToolStripMenuItem.Enabled = False
         Me.FixupAllToolStripMenuItem.Name = "FixupAllToolStripMenuItem"
         Me.FixupAllToolStripMenuItem.Size = New System.Drawing.Size(294, 24)
         Me.FixupAllToolStripMenuItem.Text = "Fixup All"

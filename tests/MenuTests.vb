@@ -279,8 +279,8 @@ Public Class MenuTests
         Assert.Equal("[var pagetitle=T1]" & vbCrLf & "[var pagedesc=D1]" & vbCrLf & "[var pagekeywords=k1,k2]" & vbCrLf & vbCrLf & "[include=header_withvars.inc]" & vbLf & "[include=content_x.inc]" & vbLf, Text("plain"))
         Assert.Equal(About, Text("about"))
 
-        ' The designer leaves Fixup All disabled (a click does nothing), so its handler is run.
-        Ui.Run(Sub() Prog.CallPrivate(f, "FixupAllToolStripMenuItem_Click", Nothing, EventArgs.Empty))
+        ' PerformClick does nothing while the item is disabled.
+        Ui.Run(Sub() f.FixupAllToolStripMenuItem.PerformClick())
         Assert.EndsWith("[var Content_File=content_x]" & vbLf & vbLf & "[include=Content_Common.inc]", Text("plain"))
         Assert.EndsWith("[var Content_File=footer]" & vbLf & "[var spare=1]" & vbLf & vbLf & "[include=Content_Common.inc]", Text("about"))
         Prog.Close(f)

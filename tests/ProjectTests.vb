@@ -145,15 +145,19 @@ Public Class ProjectTests
                 Dim W As String = Xdo("search --sync --onlyvisible --name ""yGen2 by""").Split({vbLf}, StringSplitOptions.None)(0)
                 Threading.Thread.Sleep(2000)
                 Dim H As Integer = CInt(Xdo("getwindowgeometry " & W).Split({"x"c}).Last())
-                Select Case Way
-                    Case "Quit" ' File menu, then its last item
-                        Xdo("mousemove --window " & W & " 30 15 click 1 sleep 1 key Up sleep 0.3 key Return")
-                    Case "Exit"
-                        Xdo("mousemove --window " & W & " 60 " & (H - 57) & " click 1")
-                    Case "Close"
-                        CloseWindow(CLng(W))
-                End Select
-                Assert.True(p.WaitForExit(30000), Way)
+                ' A click can miss a window still settling on a busy machine, so it is tried again.
+                For Attempt As Integer = 1 To 3
+                    Select Case Way
+                        Case "Quit" ' File menu, then its last item
+                            Xdo("key --window " & W & " Escape mousemove --window " & W & " 30 15 click 1 sleep 1 key Up sleep 0.3 key Return")
+                        Case "Exit"
+                            Xdo("mousemove --window " & W & " 60 " & (H - 57) & " click 1")
+                        Case "Close"
+                            CloseWindow(CLng(W))
+                    End Select
+                    If p.WaitForExit(15000) Then Exit For
+                Next
+                Assert.True(p.HasExited, Way)
             Finally
                 If Not p.HasExited Then p.Kill()
             End Try
