@@ -127,10 +127,6 @@ Public Class ProjectTests
         XCloseDisplay(d)
     End Sub
 
-    Private Shared Function Xdo(Args As String) As String
-        Return Process.Start(New ProcessStartInfo("timeout", "60 xdotool " & Args) With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Trim()
-    End Function
-
     <Fact>
     Public Sub QuitExitButtonAndClosingSaveTheProjectAndEnd()
         For Each Way As String In {"Quit", "Exit", "Close"}

@@ -16,14 +16,6 @@ Public Class StartTests
         Return Home
     End Function
 
-    Private Shared Function WaitFor(Condition As Func(Of Boolean), Seconds As Integer) As Boolean
-        Dim Until As Date = Now.AddSeconds(Seconds)
-        Do Until Condition() OrElse Now > Until
-            Threading.Thread.Sleep(200)
-        Loop
-        Return Condition()
-    End Function
-
     Private Shared Function AppSettings(Home As String) As String
         Try
             Return File.ReadAllText(Path.Combine(Home, "yGen2", "yGen.ini"))

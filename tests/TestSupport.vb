@@ -167,6 +167,28 @@ Public Module Env
         Return Text
     End Function
 
+    Public Function FreePort() As Integer
+        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        L.Start()
+        FreePort = CType(L.LocalEndpoint, Net.IPEndPoint).Port
+        L.Stop()
+    End Function
+
+    Public Function WaitFor(Condition As Func(Of Boolean), Seconds As Integer) As Boolean
+        Dim Until As Date = Now.AddSeconds(Seconds)
+        Do Until Condition() OrElse Now > Until
+            Threading.Thread.Sleep(100)
+        Loop
+        Return Condition()
+    End Function
+
+    ''' <summary>
+    ''' Runs xdotool, giving up after a minute, and returns what it printed.
+    ''' </summary>
+    Public Function Xdo(Args As String) As String
+        Return Process.Start(New ProcessStartInfo("timeout", "60 xdotool " & Args) With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Trim()
+    End Function
+
     Public Function Read(Folder As String, Name As String) As String
         Return File.ReadAllText(Path.Combine(Folder, Name))
     End Function

@@ -63,30 +63,6 @@ Public Class UpdateTests
         End Sub
     End Class
 
-    Private Shared Function FreePort() As Integer
-        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        L.Start()
-        FreePort = CType(L.LocalEndpoint, Net.IPEndPoint).Port
-        L.Stop()
-    End Function
-
-    ''' <summary>
-    ''' Runs xdotool, giving up after 30 seconds.
-    ''' </summary>
-    Private Shared Sub Xdo(Args As String)
-        Using x As Process = Process.Start("xdotool", Args)
-            If Not x.WaitForExit(30000) Then x.Kill()
-        End Using
-    End Sub
-
-    Private Shared Function WaitFor(Condition As Func(Of Boolean), Seconds As Integer) As Boolean
-        Dim Until As Date = Now.AddSeconds(Seconds)
-        Do Until Condition() OrElse Now > Until
-            Threading.Thread.Sleep(100)
-        Loop
-        Return Condition()
-    End Function
-
     ''' <summary>
     ''' The sample project open, its own start-up timer stopped, updates read from Url.
     ''' </summary>

@@ -173,7 +173,7 @@ Public Class UploadTests
         If WrongPassword Then
             Open("FTPPassword3=" & cEncrypt.EncryptThenWrapW("wrong"))
         Else
-            Open("FTPPort=" & FtpServer.FreePort())
+            Open("FTPPort=" & Env.FreePort())
         End If
         Prog.Click(f.cmdGenAll)
         Prog.Click(f.cmdUploadAll)
@@ -243,13 +243,6 @@ Public Class UploadTests
                 End Try
             Loop
         End Sub
-
-        Public Shared Function FreePort() As Integer
-            Dim l As New TcpListener(IPAddress.Loopback, 0)
-            l.Start()
-            FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
-            l.Stop()
-        End Function
 
         Public Function Read(Name As String) As String
             Return File.ReadAllText(Path.Combine(Root, Name))
