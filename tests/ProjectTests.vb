@@ -138,7 +138,7 @@ Public Class ProjectTests
             Info.EnvironmentVariables("MONO_IOMAP") = "all"
             Dim p As Process = Process.Start(Info)
             Try
-                Dim W As String = Xdo("search --sync --onlyvisible --name ""yGen2 by""").Split({vbLf}, StringSplitOptions.None)(0)
+                Dim W As String = Xdo("search --sync --onlyvisible --pid " & p.Id & " --name ""yGen2 by""").Split({vbLf}, StringSplitOptions.None)(0)
                 Threading.Thread.Sleep(2000)
                 Dim H As Integer = CInt(Xdo("getwindowgeometry " & W).Split({"x"c}).Last())
                 ' A click can miss a window still settling on a busy machine, so it is tried again.

@@ -57,8 +57,8 @@ Public Class StartTests
     Public Sub Batch_MissingProjectSaysSoAndExits()
         Dim Folder As String = NewFolder()
         Dim p As Process = Launch(NewDataHome(), "/AUTO", Path.Combine(Folder, "missing.yGen2"))
-        ' The message box is the program's only window; Return answers it.
-        Dim Xdo As Process = Process.Start("xdotool", "search --sync --onlyvisible --name yGen2 key Return")
+        ' The message box is the process's only window; Return answers it.
+        Dim Xdo As Process = Process.Start("xdotool", "search --sync --onlyvisible --pid " & p.Id & " --name yGen2 key Return")
         Assert.True(Xdo.WaitForExit(60000))
         Assert.True(p.WaitForExit(30000))
         Assert.Empty(Directory.GetFileSystemEntries(Folder))

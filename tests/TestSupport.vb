@@ -201,6 +201,9 @@ Public Module Prog
     Friend Function Open(Project As String) As frmMain
         Dim f As frmMain = Nothing
         Ui.Run(Sub()
+                   ' The program's lists start empty, as at a fresh start.
+                   colUnusedVars.Clear()
+                   colEditing.Clear()
                    f = New frmMain
                    f.Show()
                    If Project <> "" Then

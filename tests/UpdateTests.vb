@@ -112,13 +112,13 @@ Public Class UpdateTests
             Try
                 ' The check on start, then clicks on the status bar, Download and Exit.
                 Assert.True(S.Served("yGen2_version.txt"), "no check on start")
-                Xdo("search --sync --onlyvisible --name ""yGen2 by"" mousemove --window %1 137 628 click 1")
-                Xdo("search --sync --onlyvisible --name ""yGen2 update"" mousemove --window %1 334 314 click 1")
+                Xdo("search --sync --onlyvisible --pid " & p.Id & " --name ""yGen2 by"" mousemove --window %1 137 628 click 1")
+                Xdo("search --sync --onlyvisible --pid " & p.Id & " --name ""yGen2 update"" mousemove --window %1 334 314 click 1")
                 Dim Saved As String = Path.Combine(Home, "yGen2", "yGen2Upd.exe")
                 Assert.True(WaitFor(Function() File.Exists(Saved), 60), "no download")
                 Assert.True(S.Served("yGen2_details.txt"))
                 If File.Exists(OpenedLog) Then File.Delete(OpenedLog)
-                Xdo("search --sync --onlyvisible --name ""yGen2 by"" mousemove --window %1 66 584 click 1")
+                Xdo("search --sync --onlyvisible --pid " & p.Id & " --name ""yGen2 by"" mousemove --window %1 66 584 click 1")
                 Assert.True(p.WaitForExit(60000), "no exit")
                 Assert.Equal("the updater", File.ReadAllText(Saved))
                 Assert.Contains(Saved, Opened())
