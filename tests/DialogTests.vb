@@ -6,47 +6,6 @@ Imports LibSpacejockWin.Globals
 ''' </summary>
 Public Class DialogTests
     ''' <summary>
-    ''' Runs Act on the window thread while a UI timer runs each step, in order, on the modal window
-    ''' on top. The harness's answerer is paused meanwhile, as it would answer the outer window. A
-    ''' step that opens or closes a window ends with Post, so that window runs outside the timer.
-    ''' </summary>
-    Friend Shared Sub Drive(Act As Action, ParamArray Steps() As Action(Of Form))
-        Dim Answerer As Timer = Ui.Answerer
-        Dim Todo As New Queue(Of Action(Of Form))(Steps)
-        Dim Last As Form = Nothing
-        Dim Failure As Exception = Nothing
-        Dim Until As Date = Now.AddSeconds(30)
-        Dim T As New Timer With {.Interval = 50}
-        AddHandler T.Tick, Sub()
-                               Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-                               If Top Is Nothing OrElse (Top Is Last AndAlso Now < Until) Then Last = Top : Exit Sub
-                               Last = Top
-                               Try
-                                   If Todo.Count = 0 OrElse Failure IsNot Nothing OrElse Now > Until Then Throw New Exception("Unexpected window " & Top.Text & ", steps left " & Todo.Count)
-                                   Todo.Dequeue()(Top)
-                               Catch ex As Exception
-                                   If Failure Is Nothing Then Failure = ex
-                                   Top.DialogResult = DialogResult.Cancel
-                                   Top.Hide()
-                               End Try
-                           End Sub
-        Try
-            Ui.Run(Sub()
-                       Answerer.Enabled = False
-                       T.Start()
-                       Act()
-                   End Sub)
-        Finally
-            Ui.Run(Sub()
-                       T.Dispose()
-                       Answerer.Enabled = True
-                   End Sub)
-        End Try
-        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
-        Assert.Empty(Todo)
-    End Sub
-
-    ''' <summary>
     ''' Clicks a control after the current step, from the message loop.
     ''' </summary>
     Friend Shared Sub Post(Target As Object, Optional Method As String = "OnClick")
@@ -91,11 +50,11 @@ Public Class DialogTests
         Dim f = Prog.Open(CopySample())
         Try
             Dim Seen As String = ""
-            Drive(Sub() Prog.Click(f.mnuAbout),
-                  Sub(a)
-                      Seen = a.Text & String.Join(" ", Ui.AllControls(a).Select(Function(c) c.Text))
-                      Press(a, "OK")
-                  End Sub)
+            Ui.Drive(Sub() Prog.Click(f.mnuAbout),
+                     Sub(a)
+                         Seen = a.Text & String.Join(" ", Ui.AllControls(a).Select(Function(c) c.Text))
+                         Press(a, "OK")
+                     End Sub)
             Assert.Contains("About yGen2", Seen)
             Assert.Contains("Version 2.0.0", Seen)
             Assert.Contains("Copyright", Seen)
@@ -118,45 +77,45 @@ Public Class DialogTests
                    End Sub
         Try
             Opened()
-            Drive(Sub() Prog.Click(f.mnuContentCreator),
-                  Sub(c)
-                      Assert.Equal({"CC1"}, CType(c, frmContentCreator).Combo1.Items.Cast(Of String))
-                      Post(CType(c, frmContentCreator).cmdAdd)
-                  End Sub,
-                  Sub(e) Fill(e, "all.inc", CType(e, frmContentLineEdit).cmdEditOuter),
-                  Sub(c)
-                      Dim cc = CType(c, frmContentCreator)
-                      Assert.Equal({"all.inc|5"}, Rows(c))
-                      Prog.Click(cc.cmdNewSet)
-                      Assert.Equal({"CC1", "CC2"}, cc.Combo1.Items.Cast(Of String))
-                      cc.Combo1.SelectedIndex = 1
-                      Assert.Empty(Rows(c))
-                      Post(cc.cmdAdd)
-                  End Sub,
-                  Sub(e) Fill(e, "beta.inc", CType(e, frmContentLineEdit).cmdEditInner),
-                  Sub(c)
-                      Dim cc = CType(c, frmContentCreator)
-                      cc.Combo1.SelectedIndex = 0
-                      Assert.Equal({"all.inc|5"}, Rows(c))
-                      cc.Combo1.SelectedIndex = 1
-                      Assert.Equal({"beta.inc|5"}, Rows(c))
-                      cc.TabControl1.SelectedTab = cc.TabPage2
-                      cc.ListView1.FocusedItem = cc.ListView1.Items(0)
-                      Post(cc.ListView1, "OnDoubleClick")
-                  End Sub,
-                  Sub(e)
-                      Assert.Equal("beta.inc", CType(e, frmContentLineEdit).txtIncludeFile.Text)
-                      CType(e, frmContentLineEdit).txtCount.Text = "3"
-                      Press(e, "Save")
-                  End Sub,
-                  Sub(c)
-                      Dim cc = CType(c, frmContentCreator)
-                      Assert.Equal({"beta.inc|3"}, Rows(c))
-                      Assert.Equal("3", cProject.sGet("CC2_COUNT_1", ""))
-                      cc.ListView1.Items(0).Selected = True
-                      Prog.Click(cc.cmdRemove)
-                      Post(cc.cmdExit)
-                  End Sub)
+            Ui.Drive(Sub() Prog.Click(f.mnuContentCreator),
+                     Sub(c)
+                         Assert.Equal({"CC1"}, CType(c, frmContentCreator).Combo1.Items.Cast(Of String))
+                         Post(CType(c, frmContentCreator).cmdAdd)
+                     End Sub,
+                     Sub(e) Fill(e, "all.inc", CType(e, frmContentLineEdit).cmdEditOuter),
+                     Sub(c)
+                         Dim cc = CType(c, frmContentCreator)
+                         Assert.Equal({"all.inc|5"}, Rows(c))
+                         Prog.Click(cc.cmdNewSet)
+                         Assert.Equal({"CC1", "CC2"}, cc.Combo1.Items.Cast(Of String))
+                         cc.Combo1.SelectedIndex = 1
+                         Assert.Empty(Rows(c))
+                         Post(cc.cmdAdd)
+                     End Sub,
+                     Sub(e) Fill(e, "beta.inc", CType(e, frmContentLineEdit).cmdEditInner),
+                     Sub(c)
+                         Dim cc = CType(c, frmContentCreator)
+                         cc.Combo1.SelectedIndex = 0
+                         Assert.Equal({"all.inc|5"}, Rows(c))
+                         cc.Combo1.SelectedIndex = 1
+                         Assert.Equal({"beta.inc|5"}, Rows(c))
+                         cc.TabControl1.SelectedTab = cc.TabPage2
+                         cc.ListView1.FocusedItem = cc.ListView1.Items(0)
+                         Post(cc.ListView1, "OnDoubleClick")
+                     End Sub,
+                     Sub(e)
+                         Assert.Equal("beta.inc", CType(e, frmContentLineEdit).txtIncludeFile.Text)
+                         CType(e, frmContentLineEdit).txtCount.Text = "3"
+                         Press(e, "Save")
+                     End Sub,
+                     Sub(c)
+                         Dim cc = CType(c, frmContentCreator)
+                         Assert.Equal({"beta.inc|3"}, Rows(c))
+                         Assert.Equal("3", cProject.sGet("CC2_COUNT_1", ""))
+                         cc.ListView1.Items(0).Selected = True
+                         Prog.Click(cc.cmdRemove)
+                         Post(cc.cmdExit)
+                     End Sub)
             ' Exit hides the dialog; the main window must be usable again.
             Assert.True(f.Enabled)
             Dim Saved As String = Read(Folder, "Sample.yGen2")
@@ -179,37 +138,37 @@ Public Class DialogTests
         Dim f = Prog.Open(Project)
         Dim Today As String = Format(Now, "dd MMMM, yyyy")
         Try
-            Drive(Sub() Prog.Click(f.mnuContentCreator),
-                  Sub(c)
-                      Dim cc = CType(c, frmContentCreator)
-                      Assert.Equal("1", cc.txtNumber.Text)
-                      cc.txtDate.Text = ""
-                      Prog.Click(cc.cmdNow)
-                      Assert.Equal(Today, cc.txtDate.Text)
-                      cc.txtTitle.Text = "First"
-                      cc.txtStory.Text = "<p>One</p>"
-                      Post(cc.cmdChooseTags)
-                  End Sub,
-                  Sub(t)
-                      Assert.Equal({"alpha"}, CType(t, frmPickTags).List1.Items.Cast(Of String))
-                      CType(t, frmPickTags).List1.SetSelected(0, True)
-                      Press(t, "OK")
-                  End Sub,
-                  Sub(c)
-                      Assert.Equal("alpha", CType(c, frmContentCreator).txtTags.Text)
-                      Post(CType(c, frmContentCreator).cmdGen)
-                  End Sub,
-                  Sub(m) Press(m, "OK"),
-                  Sub(c)
-                      Dim cc = CType(c, frmContentCreator)
-                      Assert.Equal("2", cc.txtNumber.Text)
-                      cc.txtTitle.Text = "Second"
-                      cc.txtDate.Text = "01 January, 2020"
-                      cc.txtTags.Text = "beta, alpha"
-                      Post(cc.cmdGen)
-                  End Sub,
-                  Sub(m) Press(m, "OK"),
-                  Sub(c) Post(CType(c, frmContentCreator).cmdExit))
+            Ui.Drive(Sub() Prog.Click(f.mnuContentCreator),
+                     Sub(c)
+                         Dim cc = CType(c, frmContentCreator)
+                         Assert.Equal("1", cc.txtNumber.Text)
+                         cc.txtDate.Text = ""
+                         Prog.Click(cc.cmdNow)
+                         Assert.Equal(Today, cc.txtDate.Text)
+                         cc.txtTitle.Text = "First"
+                         cc.txtStory.Text = "<p>One</p>"
+                         Post(cc.cmdChooseTags)
+                     End Sub,
+                     Sub(t)
+                         Assert.Equal({"alpha"}, CType(t, frmPickTags).List1.Items.Cast(Of String))
+                         CType(t, frmPickTags).List1.SetSelected(0, True)
+                         Press(t, "OK")
+                     End Sub,
+                     Sub(c)
+                         Assert.Equal("alpha", CType(c, frmContentCreator).txtTags.Text)
+                         Post(CType(c, frmContentCreator).cmdGen)
+                     End Sub,
+                     Sub(m) Press(m, "OK"),
+                     Sub(c)
+                         Dim cc = CType(c, frmContentCreator)
+                         Assert.Equal("2", cc.txtNumber.Text)
+                         cc.txtTitle.Text = "Second"
+                         cc.txtDate.Text = "01 January, 2020"
+                         cc.txtTags.Text = "beta, alpha"
+                         Post(cc.cmdGen)
+                     End Sub,
+                     Sub(m) Press(m, "OK"),
+                     Sub(c) Post(CType(c, frmContentCreator).cmdExit))
             Assert.Equal("[include=header_news0001.inc]" & vbLf & "[include=content_news0001.inc]", Read(Folder, "Templates/news0001.template"))
             Assert.Equal("<h2><!-- title -->First<!-- end title --></h2><!-- date -->" & Today & "<!-- end date --> <!-- story --><p>One</p><!-- end story --><!-- num=1--> <!-- tags -->alpha<!-- end tags -->", Read(Folder, "Includes/content_news0001.inc"))
             Assert.Equal("<title>First #1</title>", Read(Folder, "Includes/header_news0001.inc"))
@@ -247,31 +206,31 @@ Public Class DialogTests
         Dim Project As String = CopySample()
         Dim f = Prog.Open(Project)
         Try
-            Drive(Sub() Prog.Click(f.mnuSettings),
-                  Sub(s)
-                      Dim w = CType(s, frmSettings)
-                      Assert.True(w.optHTML.Checked)
-                      Assert.Equal({"http://www.example.com/", "21", "images/"}, {w.txtWebUrl.Text, w.txtFTPPort.Text, w.txtImagesFolder.Text})
-                      w.optOther.Checked = True : w.txtOtherExt.Text = " .PHP"
-                      w.txtFTPLoginName.Text = "bob" : w.txtFTPPort.Text = "2121" : w.txtFTPPassword.Text = "s3cret" : w.txtRemoteFolder.Text = "www"
-                      w.txtURL.Text = "ftp.site.test" : w.txtWebUrl.Text = "http://site.test" : w.txtImagesFolder.Text = "pics/" : w.txtRunAfterCompile.Text = "echo hi"
-                      w.chkFTPS.Checked = True : w.chkDoVersionFiles.Checked = True
-                      Press(s, "OK")
-                  End Sub)
+            Ui.Drive(Sub() Prog.Click(f.mnuSettings),
+                     Sub(s)
+                         Dim w = CType(s, frmSettings)
+                         Assert.True(w.optHTML.Checked)
+                         Assert.Equal({"http://www.example.com/", "21", "images/"}, {w.txtWebUrl.Text, w.txtFTPPort.Text, w.txtImagesFolder.Text})
+                         w.optOther.Checked = True : w.txtOtherExt.Text = " .PHP"
+                         w.txtFTPLoginName.Text = "bob" : w.txtFTPPort.Text = "2121" : w.txtFTPPassword.Text = "s3cret" : w.txtRemoteFolder.Text = "www"
+                         w.txtURL.Text = "ftp.site.test" : w.txtWebUrl.Text = "http://site.test" : w.txtImagesFolder.Text = "pics/" : w.txtRunAfterCompile.Text = "echo hi"
+                         w.chkFTPS.Checked = True : w.chkDoVersionFiles.Checked = True
+                         Press(s, "OK")
+                     End Sub)
             Dim Saved As String = File.ReadAllText(Project)
             For Each Line As String In {"Extension=.php", "FTPLoginName=bob", "FTPPort=2121", "FTPPath=www/", "BaseURL=ftp.site.test", "WEBSITEURL=http://site.test/", "WebImagesFolder=pics/", "RunAfterCompile=echo hi", "FTPS=True", "DoVersionsFirst=1"}
                 Assert.Contains(Line & vbLf, Saved.Replace(vbCr, ""))
             Next
             Assert.DoesNotContain("s3cret", Saved)
             Assert.Equal("s3cret", cDecrypt.DecryptWithUnwrapW(cProject.sGet("FTPPassword3", "")))
-            Drive(Sub() Prog.Click(f.mnuSettings),
-                  Sub(s)
-                      Dim w = CType(s, frmSettings)
-                      Assert.True(w.optOther.Checked AndAlso w.chkFTPS.Checked AndAlso w.chkDoVersionFiles.Checked)
-                      Assert.Equal({".php", "bob", "2121", "s3cret", "www/", "ftp.site.test", "http://site.test/", "pics/", "echo hi"},
-                                   {w.txtOtherExt.Text, w.txtFTPLoginName.Text, w.txtFTPPort.Text, w.txtFTPPassword.Text, w.txtRemoteFolder.Text, w.txtURL.Text, w.txtWebUrl.Text, w.txtImagesFolder.Text, w.txtRunAfterCompile.Text})
-                      Press(s, "OK")
-                  End Sub)
+            Ui.Drive(Sub() Prog.Click(f.mnuSettings),
+                     Sub(s)
+                         Dim w = CType(s, frmSettings)
+                         Assert.True(w.optOther.Checked AndAlso w.chkFTPS.Checked AndAlso w.chkDoVersionFiles.Checked)
+                         Assert.Equal({".php", "bob", "2121", "s3cret", "www/", "ftp.site.test", "http://site.test/", "pics/", "echo hi"},
+                                      {w.txtOtherExt.Text, w.txtFTPLoginName.Text, w.txtFTPPort.Text, w.txtFTPPassword.Text, w.txtRemoteFolder.Text, w.txtURL.Text, w.txtWebUrl.Text, w.txtImagesFolder.Text, w.txtRunAfterCompile.Text})
+                         Press(s, "OK")
+                     End Sub)
         Finally
             Prog.Close(f)
         End Try
@@ -284,16 +243,16 @@ Public Class DialogTests
         Try
             ' Cancel, then the window's own close.
             For Each Closing As String In {"Cancel", ""}
-                Drive(Sub() Prog.Click(f.mnuSettings),
-                      Sub(s)
-                          CType(s, frmSettings).txtWebUrl.Text = "http://other.test/"
-                          CType(s, frmSettings).optHTM.Checked = True
-                          If Closing = "" Then s.BeginInvoke(New Action(AddressOf s.Close)) Else Press(s, Closing)
-                      End Sub)
+                Ui.Drive(Sub() Prog.Click(f.mnuSettings),
+                         Sub(s)
+                             CType(s, frmSettings).txtWebUrl.Text = "http://other.test/"
+                             CType(s, frmSettings).optHTM.Checked = True
+                             If Closing = "" Then s.BeginInvoke(New Action(AddressOf s.Close)) Else Press(s, Closing)
+                         End Sub)
             Next
             Assert.Contains("WEBSITEURL=http://www.example.com/", File.ReadAllText(Project))
             Assert.Contains("Extension=.html", File.ReadAllText(Project))
-            Drive(Sub() Prog.Click(f.mnuSettings), Sub(s) Press(s, "Check for Update"))
+            Ui.Drive(Sub() Prog.Click(f.mnuSettings), Sub(s) Press(s, "Check for Update"))
             Assert.StartsWith("Could not check for update", f.tsbStatus.Text)
         Finally
             Prog.Close(f)

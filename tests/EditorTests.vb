@@ -88,12 +88,6 @@ Public Class EditorTests
         Return Ed.GetType().GetField("_Find", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Ed)
     End Function
 
-    ''' <summary>Runs Action while Drive answers the modal dialog it opens, in place of Ui.Answer.</summary>
-    Private Shared Sub WithDialog(Drive As Action(Of Form), Action As Action)
-        Ui.OnNextDialog(Drive)
-        Ui.Run(Action)
-    End Sub
-
     <Fact>
     Public Sub Open_ShowsTheTemplateColouredWithItsVarsMenu()
         Dim Ed = Open()
@@ -158,10 +152,7 @@ Public Class EditorTests
         Dim Outside As String = Path.Combine(Folder, "Templates", "about.template")
         For Each Chosen In {Path.Combine(Folder, "Includes", "footer.inc"), Outside}
             Ui.Run(Sub() Ed.txtMain.Select(0, 0))
-            WithDialog(Sub(d)
-                           Ui.AllControls(d).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = Chosen
-                           Ui.AllControls(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                       End Sub, Sub() Prog.Click(Ed.tsbPickInc))
+            Ui.Drive(Sub() Prog.Click(Ed.tsbPickInc), Typed(Chosen))
         Next
         Assert.StartsWith("[include=" & Outside & "][include=footer.inc][var", Txt(Ed))
         Assert.Equal(IncludeColour, ColourOf(Ed, "[include=footer.inc]"))

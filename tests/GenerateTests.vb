@@ -68,24 +68,17 @@ Public Class GenerateTests
         Dim p As String = Make("", Files.ToArray())
         Dim f = Prog.Open(p)
         Dim Built = Function() Enumerable.Range(1, 8).Count(Function(i) Page(p, "t" & i & ".html") IsNot Nothing)
-        Dim T As New System.Windows.Forms.Timer With {.Interval = 5}
         ' Stop is clicked while the first page's missing-include message is up; that page, empty, is
         ' still written.
-        AddHandler T.Tick, Sub()
-                               If Application.OpenForms.Cast(Of Form).Any(Function(x) x.Modal AndAlso x.Visible) Then
-                                   T.Stop()
-                                   Prog.Click(f.cmdStopCompile)
-                               End If
-                           End Sub
-        Ui.Run(Sub()
-                   T.Start()
-                   Prog.Click(f.cmdGenAll)
-               End Sub)
+        Ui.Drive(Sub() Prog.Click(f.cmdGenAll),
+                 Sub(m)
+                     Prog.Click(f.cmdStopCompile)
+                     Press("OK")(m)
+                 End Sub)
         Assert.Equal(1, Built())
         Assert.False(f.cmdStopCompile.Enabled)
         Prog.Click(f.cmdGenAll)
         Assert.Equal(8, Built())
-        Ui.Run(Sub() T.Dispose())
         Prog.Close(f)
     End Sub
 

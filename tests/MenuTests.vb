@@ -31,15 +31,13 @@ Public Class MenuTests
         Prog.Click(f.mnuRescan)
         Assert.Equal("about,index,later", Names(f))
 
-        Dialogs.Act(Typed(Tpl("fresh")))
-        Prog.Click(f.mnuNewTemplate)
+        Ui.Drive(Sub() Prog.Click(f.mnuNewTemplate), Typed(Tpl("fresh")))
         Assert.Equal("", Text("fresh"))
 
         ' The copy takes the focused template's text and its compiled extension.
         Ui.Run(Sub() cProject.sSet("Ext_about", ".php"))
         Prog.SelectRows(f, "about")
-        Dialogs.Act(Typed(Tpl("about2")))
-        Prog.Click(f.mnuCopyTemplate)
+        Ui.Drive(Sub() Prog.Click(f.mnuCopyTemplate), Typed(Tpl("about2")))
         Assert.Equal(Text("about"), Text("about2"))
         Assert.Equal(".php", cProject.sGet("Ext_about2", ""))
 
@@ -50,8 +48,10 @@ Public Class MenuTests
                    cSettings.sSet("Template_File", "ch_*")
                    cSettings.sSet("Template_Content", "[var n=*N*][var next=*N+1*]")
                End Sub)
-        Dialogs.Act(Press("Create Templates"))
-        Prog.Click(f.CreateMultipleToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.CreateMultipleToolStripMenuItem), Sub(d)
+                                                                           Press("Create Templates")(d)
+                                                                           d.Close()
+                                                                       End Sub)
         Assert.Equal("[var n=3][var next=4]", Text("ch_3"))
         Assert.Equal("about,about2,ch_2,ch_3,fresh,index,later", Names(f))
         Prog.Close(f)
@@ -61,20 +61,17 @@ Public Class MenuTests
     Public Sub Template_AddTextAndMergeOrRemoveTags()
         Dim f = Prog.Open(P)
         Prog.SelectRows(f, "about", "index")
-        Dialogs.Act(Typed("<!-- top -->"))
-        Prog.Click(f.AddTextToSelectedToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.AddTextToSelectedToolStripMenuItem), Typed("<!-- top -->"))
         Assert.StartsWith("<!-- top -->" & vbLf & "[var pagetitle=About]", Text("about"))
 
         ' New tags are trimmed and joined to the existing ones without repeats or blanks.
-        Dialogs.Act(Typed(" news , ,home,sample"))
-        Prog.Click(f.AddTagsToSelectedTemplatesToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.AddTagsToSelectedTemplatesToolStripMenuItem), Typed(" news , ,home,sample"))
         Assert.StartsWith("[Tags=home,sample,news]" & vbLf & vbLf & "<!-- top -->", Text("index"))
         Assert.StartsWith("[Tags=sample,news,home]", Text("about"))
         Assert.Single(Split(Text("about"), "[Tags").Skip(1))
 
         Prog.SelectRows(f, "about", "index")
-        Dialogs.Act(Typed("SAMPLE"))
-        Prog.Click(f.RemoveTagsFromSelectedTemplatesToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.RemoveTagsFromSelectedTemplatesToolStripMenuItem), Typed("SAMPLE"))
         Assert.StartsWith("[Tags=home,news]", Text("index"))
         Assert.StartsWith("[Tags=news,home]", Text("about"))
         Prog.Close(f)
@@ -85,20 +82,17 @@ Public Class MenuTests
         File.WriteAllText(Tpl("index"), "[var pagekeywords=a,b]" & vbLf & "<p>x</p>")
         Dim f = Prog.Open(P)
         Prog.SelectRows(f, "about", "index")
-        Dialogs.Act(Typed("b, c"))
-        Prog.Click(f.AddKeywordsToSelectedTemplatesToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.AddKeywordsToSelectedTemplatesToolStripMenuItem), Typed("b, c"))
         Assert.Equal("[var pagekeywords=a,b,c]" & vbCrLf & vbCrLf & "<p>x</p>", Text("index"))
         Assert.DoesNotContain("pagekeywords", Text("about"))
 
         ' A one-row job before leaves the progress bar's maximum at 1; the removal still runs on
         ' both rows, and a template without keywords is left as it was.
         Prog.SelectRows(f, "about")
-        Dialogs.Act(Typed("<!-- -->"))
-        Prog.Click(f.AddTextToSelectedToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.AddTextToSelectedToolStripMenuItem), Typed("<!-- -->"))
         Dim About As String = Text("about")
         Prog.SelectRows(f, "index", "about")
-        Dialogs.Act(Typed("B"))
-        Prog.Click(f.RemoveKeywordFromSelectedTemplatesToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.RemoveKeywordFromSelectedTemplatesToolStripMenuItem), Typed("B"))
         Assert.StartsWith("[var pagekeywords=a,c]" & vbLf & vbLf, Text("index"))
         Assert.Equal(About, Text("about"))
         Prog.Close(f)
@@ -125,17 +119,17 @@ Public Class MenuTests
         Dim f = Prog.Open(P)
         Dim Initial As String = "", Status As String = ""
         ' Replace in the Templates folder, confirm and leave.
-        Dialogs.Act(Sub(d)
-                        Dim r = CType(d, frmReplace)
-                        Initial = r.txtSourcePath.Text
-                        r.cmdTemplates.PerformClick()
-                        r.txtOld.Text = "welcome"
-                        r.txtNew.Text = "Hello"
-                        r.cmdGo.PerformClick()
-                        Status = r.lblStatus.Text
-                        r.cmdQuit.PerformClick()
-                    End Sub, Press("Yes"))
-        Prog.Click(f.mnuReplace)
+        Ui.Drive(Sub() Prog.Click(f.mnuReplace),
+                 Sub(d)
+                     Dim r = CType(d, frmReplace)
+                     Initial = r.txtSourcePath.Text
+                     r.cmdTemplates.PerformClick()
+                     r.txtOld.Text = "welcome"
+                     r.txtNew.Text = "Hello"
+                     r.cmdGo.PerformClick()
+                     Status = r.lblStatus.Text
+                     r.cmdQuit.PerformClick()
+                 End Sub, Press("Yes"))
         Assert.Equal(Inc(""), Initial)
         Assert.Equal("Replaced data in 1 files", Status)
         Assert.Contains("<p>Hello to [SiteName].", Text("index"))
@@ -154,12 +148,12 @@ Public Class MenuTests
                    r.Show()
                End Sub)
         ' The folder picker opens on Desktop, whose first folder is the home folder.
-        Dialogs.Act(Sub(d)
-                        Dim t = Ui.AllControls(d).OfType(Of TreeView).First()
-                        t.SelectedNode = t.Nodes(0).Nodes(0)
-                        Press("OK")(d)
-                    End Sub)
-        Prog.Click(r.cmdPickPath)
+        Ui.Drive(Sub() Prog.Click(r.cmdPickPath),
+                 Sub(d)
+                     Dim t = Ui.AllControls(d).OfType(Of TreeView).First()
+                     t.SelectedNode = t.Nodes(0).Nodes(0)
+                     Press("OK")(d)
+                 End Sub)
         Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Personal), r.txtSourcePath.Text)
         Ui.Run(Sub()
                    r.txtSourcePath.Text = Folder
@@ -233,11 +227,11 @@ Public Class MenuTests
     Public Sub Tools_SettingsContentCreatorAndArchiveUnusedIncludes()
         File.WriteAllText(Inc("unused.inc"), "x")
         Dim f = Prog.Open(P)
-        Dialogs.Act(Sub(d)
-                        CType(d, frmSettings).txtWebUrl.Text = "http://site.example"
-                        Press("OK")(d)
-                    End Sub)
-        Prog.Click(f.mnuSettings)
+        Ui.Drive(Sub() Prog.Click(f.mnuSettings),
+                 Sub(d)
+                     CType(d, frmSettings).txtWebUrl.Text = "http://site.example"
+                     Press("OK")(d)
+                 End Sub)
         Assert.Contains("WEBSITEURL=http://site.example/", File.ReadAllText(P))
 
         Ui.Answer("Exit")

@@ -2,76 +2,19 @@ Imports System.Reflection
 Imports System.Runtime.InteropServices
 Imports LibSpacejockWin.Globals
 
-''' <summary>
-''' Fills and answers the program's modal dialogs (file dialogs, input boxes, its own forms) in
-''' turn, one step per dialog. The harness's answerer waits meanwhile, so that it cannot press a
-''' button before a field is filled.
-''' </summary>
-Friend Module Dialogs
-    Private ReadOnly Steps As New Queue(Of Action(Of Form))
-    Private WithEvents Ticker As System.Windows.Forms.Timer
-    Private Last As Form
-    Private Deadline As Date
-
-    Sub Act(ParamArray Acts() As Action(Of Form))
-        Ui.Run(Sub()
-                   Steps.Clear()
-                   Deadline = Now.AddSeconds(20)
-                   Array.ForEach(Acts, AddressOf Steps.Enqueue)
-                   Ui.Answerer.Enabled = False
-                   If Ticker Is Nothing Then Ticker = New System.Windows.Forms.Timer With {.Interval = 30}
-                   Ticker.Enabled = True
-               End Sub)
-    End Sub
-
-    Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-        ' Steps that no dialog took in time are dropped, so a failed test cannot stall the next.
-        If Now > Deadline Then Steps.Clear()
-        Ticker.Enabled = Steps.Count > 0
-        Ui.Answerer.Enabled = Not Ticker.Enabled
-        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-        ' A dialog may stay shown a moment after its step closed it.
-        If f Is Nothing OrElse f Is Last OrElse Steps.Count = 0 Then Exit Sub
-        Last = f
-        Dim a = Steps.Dequeue()
-        Ticker.Enabled = Steps.Count > 0
-        ' Posted, so that ticks go on in any dialog the step opens.
-        f.BeginInvoke(Sub()
-                          Ui.Answerer.Enabled = Not Ticker.Enabled
-                          a(f)
-                      End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' Types into the first text field (a file dialog's name box, an input box) and presses OK.
-    ''' </summary>
-    Function Typed(Text As String) As Action(Of Form)
-        Return Sub(f)
-                   Ui.AllControls(f).First(Function(c) c.Visible AndAlso (TypeOf c Is TextBox OrElse (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))).Text = Text
-                   Press("OK", "Save", "Open")(f)
-               End Sub
-    End Function
-
-    Function Press(ParamArray Texts() As String) As Action(Of Form)
-        Return Sub(f) Ui.AllControls(f).OfType(Of Button).First(Function(b) Texts.Contains(b.Text.Replace("&", ""))).PerformClick()
-    End Function
-End Module
-
 Public Class ProjectTests
     <Fact>
     Public Sub NewProject_AsksNameThenSettingsAndSavesIt()
         Dim f = Prog.Open(CopySample())
         Dim Project As String = Path.Combine(NewFolder(), "Fresh.yGen2")
-        Dialogs.Act(Typed(Project), Press("OK"))
-        Prog.Click(f.mnuNewProject)
+        Ui.Drive(Sub() Prog.Click(f.mnuNewProject), Typed(Project), Press("OK"))
         Assert.True(File.Exists(Project))
         Assert.Equal(Project, ProjectFile)
         Assert.True(ProjectLoaded)
 
         ' Cancel in Settings leaves no project and no file.
         Dim Other As String = Path.Combine(NewFolder(), "Dropped.yGen2")
-        Dialogs.Act(Typed(Other), Press("Cancel"))
-        Prog.Click(f.mnuNewProject)
+        Ui.Drive(Sub() Prog.Click(f.mnuNewProject), Typed(Other), Press("Cancel"))
         Assert.False(File.Exists(Other))
         Assert.Equal("", ProjectFile)
         Assert.False(ProjectLoaded)
@@ -83,8 +26,7 @@ Public Class ProjectTests
         Dim f = Prog.Open(CopySample())
         Dim Other As String = CopySample()
         File.WriteAllText(Other, "ProjectTitle=Other Site")
-        Dialogs.Act(Typed(Other))
-        Prog.Click(f.mnuOpenProject)
+        Ui.Drive(Sub() Prog.Click(f.mnuOpenProject), Typed(Other))
         Assert.Equal(Other, ProjectFile)
         Assert.Equal("Other Site", f.txtProjTitle.Text)
         Assert.Equal(2, f.ListFiles.Items.Count)
@@ -95,13 +37,11 @@ Public Class ProjectTests
         Assert.Contains("ProjectTitle=Renamed", File.ReadAllText(Other))
 
         Dim Copy As String = Path.Combine(NewFolder(), "Copy.yGen2")
-        Dialogs.Act(Typed(Copy))
-        Prog.Click(f.mnuSaveProjectAs)
+        Ui.Drive(Sub() Prog.Click(f.mnuSaveProjectAs), Typed(Copy))
         Assert.Equal(Copy, ProjectFile)
         Assert.Contains("ProjectTitle=Renamed", File.ReadAllText(Copy))
         ' Cancelling Save As keeps the project where it was.
-        Dialogs.Act(Press("Cancel"))
-        Prog.Click(f.mnuSaveProjectAs)
+        Ui.Drive(Sub() Prog.Click(f.mnuSaveProjectAs), Press("Cancel"))
         Assert.Equal(Copy, ProjectFile)
         Prog.Close(f)
     End Sub

@@ -13,6 +13,8 @@ Public Module Ui
     Private ReadOnly Answers As New Queue(Of String)
     Public WithEvents Answerer As System.Windows.Forms.Timer
     Public ReadOnly Seen As New List(Of String)
+    Private Const RunSeconds As Integer = 120, StepSeconds As Integer = 30
+    Private Pending As IAsyncResult
 
     Private Sub Start()
         If Host IsNot Nothing Then Exit Sub
@@ -31,18 +33,25 @@ Public Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs Action on the window thread and passes back its exception.
+    ''' Runs Action on the window thread and passes back its exception. A step that keeps the thread
+    ''' longer than RunSeconds fails, and so does every later one while it still runs.
     ''' </summary>
     Public Sub Run(Action As Action)
         Start()
+        If Not Host.InvokeRequired Then
+            Action()
+            Exit Sub
+        End If
+        If Pending IsNot Nothing AndAlso Not Pending.IsCompleted Then Throw New TimeoutException("The window thread is still busy with an earlier test's step")
         Dim Failure As Exception = Nothing
-        Host.Invoke(Sub()
-                        Try
-                            Action()
-                        Catch ex As Exception
-                            Failure = ex
-                        End Try
-                    End Sub)
+        Pending = Host.BeginInvoke(New Action(Sub()
+                                                  Try
+                                                      Action()
+                                                  Catch ex As Exception
+                                                      Failure = ex
+                                                  End Try
+                                              End Sub))
+        If Not Pending.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(RunSeconds)) Then Throw New TimeoutException("The window thread did not finish a step within " & RunSeconds & " s")
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
     End Sub
 
@@ -58,26 +67,77 @@ Public Module Ui
     End Sub
 
     ''' <summary>
-    ''' Hands the next modal form to Fill, which fills it in and accepts it; the answerer waits
-    ''' meanwhile.
+    ''' Runs Act on the window thread while each step, in order, takes the next modal window that
+    ''' comes on top. A window that took a step is left to it; the answerer takes the others once
+    ''' the steps are used up. A step that throws, that no window took within StepSeconds, or whose
+    ''' window stays open that long after it, fails the test and that window is cancelled. The
+    ''' answerer is on again at the end, whatever happened.
     ''' </summary>
-    Public Sub OnNextDialog(Fill As Action(Of Form))
+    Public Sub Drive(Act As Action, ParamArray Steps() As Action(Of Form))
+        Dim Todo As New Queue(Of Action(Of Form))(Steps)
+        Dim Taken As New HashSet(Of Form), Running As New HashSet(Of Form)
+        Dim Last As Form = Nothing
+        Dim Failure As Exception = Nothing
+        Dim Until As Date = Now.AddSeconds(StepSeconds)
+        Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler T.Tick, Sub()
+                               Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               Dim Changed As Boolean = Top IsNot Last
+                               Last = Top
+                               If Now > Until AndAlso (Todo.Count > 0 OrElse Taken.Contains(Top)) AndAlso Not Running.Contains(Top) Then
+                                   If Failure Is Nothing Then Failure = New TimeoutException(If(Todo.Count > 0, Todo.Count & " dialog step(s) not taken", "'" & Top.Text & "' still open after its step") & " within " & StepSeconds & " s")
+                                   Todo.Clear()
+                                   If Top IsNot Nothing Then Top.DialogResult = DialogResult.Cancel
+                               End If
+                               Answerer.Enabled = Todo.Count = 0 AndAlso Not Taken.Contains(Top)
+                               If Not Changed OrElse Top Is Nothing OrElse Todo.Count = 0 OrElse Running.Contains(Top) Then Exit Sub
+                               Dim StepAction As Action(Of Form) = Todo.Dequeue()
+                               Taken.Add(Top)
+                               Running.Add(Top)
+                               Until = Now.AddSeconds(StepSeconds)
+                               ' Posted, so that ticks go on in any window the step opens.
+                               Top.BeginInvoke(New Action(Sub()
+                                                              Try
+                                                                  StepAction(Top)
+                                                              Catch ex As Exception
+                                                                  If Failure Is Nothing Then Failure = ex
+                                                                  Top.DialogResult = DialogResult.Cancel
+                                                              End Try
+                                                              Running.Remove(Top)
+                                                              Until = Now.AddSeconds(StepSeconds)
+                                                          End Sub))
+                           End Sub
+        Try
+            Run(Sub()
+                    Answerer.Enabled = Todo.Count = 0
+                    T.Start()
+                    Act()
+                End Sub)
+        Finally
+            Host.BeginInvoke(New Action(Sub()
+                                            T.Dispose()
+                                            Answerer.Enabled = True
+                                        End Sub))
+        End Try
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
+        If Todo.Count > 0 Then Throw New Exception(Todo.Count & " dialog step(s) not taken")
+    End Sub
+
+    ''' <summary>
+    ''' Forgets queued answers and turns the answerer on, as at the start of a test.
+    ''' </summary>
+    Public Sub Reset()
         Run(Sub()
-                Answerer.Enabled = False
-                Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
-                AddHandler T.Tick, Sub()
-                                       Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                       If d Is Nothing Then Exit Sub
-                                       T.Dispose()
-                                       Fill(d)
-                                       Answerer.Enabled = True
-                                   End Sub
-                T.Start()
+                SyncLock Answers
+                    Answers.Clear()
+                End SyncLock
+                Answerer.Enabled = True
             End Sub)
     End Sub
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        ' The modal window on top: one that a dialog opens comes after the dialog.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If f.Modal AndAlso f.Visible Then
                 Dim Btn As String = "OK"
                 SyncLock Answers
@@ -102,6 +162,26 @@ Public Module Ui
     End Function
 End Module
 
+
+''' <summary>
+''' Steps for Ui.Drive that fill and answer the program's dialogs (file dialogs, input boxes, its
+''' own forms).
+''' </summary>
+Friend Module Dialogs
+    ''' <summary>
+    ''' Types into the first text field (a file dialog's name box, an input box) and presses OK.
+    ''' </summary>
+    Function Typed(Text As String) As Action(Of Form)
+        Return Sub(f)
+                   Ui.AllControls(f).First(Function(c) c.Visible AndAlso (TypeOf c Is TextBox OrElse (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))).Text = Text
+                   Press("OK", "Save", "Open")(f)
+               End Sub
+    End Function
+
+    Function Press(ParamArray Texts() As String) As Action(Of Form)
+        Return Sub(f) Ui.AllControls(f).OfType(Of Button).First(Function(b) Texts.Contains(b.Text.Replace("&", ""))).PerformClick()
+    End Function
+End Module
 
 ''' <summary>
 ''' A private folder for each test run: app data under XDG_DATA_HOME, a recording xdg-open first
@@ -200,6 +280,7 @@ End Module
 Public Module Prog
     Friend Function Open(Project As String) As frmMain
         Dim f As frmMain = Nothing
+        Ui.Reset()
         Ui.Run(Sub()
                    ' The program's lists start empty, as at a fresh start.
                    colUnusedVars.Clear()

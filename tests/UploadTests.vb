@@ -42,16 +42,6 @@ Public Class UploadTests
         Return f.tsbStatus.Text
     End Function
 
-    ''' <summary>
-    ''' Answers the next file dialog with Names typed into its file name box, then Open.
-    ''' </summary>
-    Private Shared Sub PickFiles(Names As String)
-        Ui.OnNextDialog(Sub(d)
-                         Ui.AllControls(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Names
-                         Ui.AllControls(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                     End Sub)
-    End Sub
-
     <Fact>
     Public Sub UploadAll_SendsEveryGeneratedPage()
         Open()
@@ -80,8 +70,7 @@ Public Class UploadTests
     Public Sub UploadAsciiFile_SendsTheChosenFileAsText()
         Open()
         File.WriteAllText(Path.Combine(Folder, "style.css"), "x" & vbCrLf & "y" & vbCrLf)
-        PickFiles(Path.Combine(Folder, "style.css"))
-        Prog.Click(f.UploadAsciiFileToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.UploadAsciiFileToolStripMenuItem), Typed(Path.Combine(Folder, "style.css")))
         ' The server stores text transfers with its own line ends.
         Assert.Equal("x" & vbLf & "y" & vbLf, Server.Read("site/style.css"))
     End Sub
@@ -91,8 +80,7 @@ Public Class UploadTests
         Open()
         Directory.CreateDirectory(Path.Combine(Folder, "Images"))
         File.WriteAllText(Path.Combine(Folder, "Images", "pic.png"), "A" & vbCrLf)
-        PickFiles(Path.Combine(Folder, "Images", "pic.png"))
-        Prog.Click(f.UploadBinaryFileToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.UploadBinaryFileToolStripMenuItem), Typed(Path.Combine(Folder, "Images", "pic.png")))
         Assert.Equal("A" & vbCrLf, Server.Read("site/images/pic.png"))
     End Sub
 
@@ -103,8 +91,7 @@ Public Class UploadTests
         Directory.CreateDirectory(Path.Combine(Folder, "Images"))
         File.WriteAllText(Path.Combine(Folder, "Images", "a.png"), "A" & vbCrLf)
         File.WriteAllText(Path.Combine(Folder, "Images", "b.gif"), "B")
-        PickFiles("""a.png"" ""b.gif""")
-        Prog.Click(f.UploadImageToolStripMenuItem)
+        Ui.Drive(Sub() Prog.Click(f.UploadImageToolStripMenuItem), Typed("""a.png"" ""b.gif"""))
         Assert.Equal("A" & vbCrLf, Server.Read("site/pics/a.png"))
         Assert.Equal("B", Server.Read("site/pics/b.gif"))
         Assert.Equal("All Uploads Complete", Status())
@@ -201,16 +188,16 @@ Public Class UploadTests
     <Fact>
     Public Sub Settings_FtpFieldsSavedThroughTheDialogLetTheUploadLogIn()
         Open("FTPLoginName=", "FTPPassword3=", "FTPPort=", "FTPPath=", "BaseURL=")
-        Ui.OnNextDialog(Sub(d)
-                         Dim s = DirectCast(d, frmSettings)
-                         s.txtFTPLoginName.Text = FtpServer.User
-                         s.txtFTPPassword.Text = FtpServer.Pass
-                         s.txtFTPPort.Text = CStr(Server.Port)
-                         s.txtRemoteFolder.Text = "/site"
-                         s.txtURL.Text = "127.0.0.1"
-                         s.cmdOK.PerformClick()
-                     End Sub)
-        Prog.Click(f.mnuSettings)
+        Ui.Drive(Sub() Prog.Click(f.mnuSettings),
+                 Sub(d)
+                     Dim s = DirectCast(d, frmSettings)
+                     s.txtFTPLoginName.Text = FtpServer.User
+                     s.txtFTPPassword.Text = FtpServer.Pass
+                     s.txtFTPPort.Text = CStr(Server.Port)
+                     s.txtRemoteFolder.Text = "/site"
+                     s.txtURL.Text = "127.0.0.1"
+                     s.cmdOK.PerformClick()
+                 End Sub)
         Prog.Click(f.cmdGenAll)
         Prog.Click(f.cmdUploadAll)
         Assert.Contains("<h1>Welcome</h1>", Server.Read("site/index.html"))

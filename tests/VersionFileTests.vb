@@ -24,19 +24,19 @@ Public Class VersionFileTests
         Put(Folder, "IniFiles.txt", "old.inc, V/old.tpl, V/current.txt, True" & vbCrLf)
         Dim f = Prog.Open(Project)
         Try
-            Drive(Sub() Prog.Click(f.mnuSettings),
-                  Sub(s)
-                      CType(s, frmSettings).chkDoVersionFiles.Checked = True
-                      Post(CType(s, frmSettings).cmdSetupVersions)
-                  End Sub,
-                  Sub(x)
-                      Dim Grid = CType(x, frmExternalIncludes).grdFiles
-                      Assert.Equal({"old.inc", "V/old.tpl", "V/current.txt", True}, Grid.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))
-                      Grid.Rows.RemoveAt(0)
-                      Grid.Rows.Add("version.inc", "V/version.tpl", "V/current.txt", False)
-                      DialogTests.Press(x, "Save")
-                  End Sub,
-                  Sub(s) DialogTests.Press(s, "OK"))
+            Ui.Drive(Sub() Prog.Click(f.mnuSettings),
+                     Sub(s)
+                         CType(s, frmSettings).chkDoVersionFiles.Checked = True
+                         Post(CType(s, frmSettings).cmdSetupVersions)
+                     End Sub,
+                     Sub(x)
+                         Dim Grid = CType(x, frmExternalIncludes).grdFiles
+                         Assert.Equal({"old.inc", "V/old.tpl", "V/current.txt", True}, Grid.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))
+                         Grid.Rows.RemoveAt(0)
+                         Grid.Rows.Add("version.inc", "V/version.tpl", "V/current.txt", False)
+                         DialogTests.Press(x, "Save")
+                     End Sub,
+                     Sub(s) DialogTests.Press(s, "OK"))
             Assert.Equal("version.inc,V/version.tpl,V/current.txt,False" & vbCrLf, Read(Folder, "IniFiles.txt"))
             Prog.Click(f.cmdGenAll)
             Assert.Equal("v2.5.1 on Mar 05, 2024: Faster", Read(Folder, "Includes/version.inc"))
