@@ -452,6 +452,8 @@ Friend Class frmEditor
     Private Sub frmEditor_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         Find = New frmFind
+        ' The designer does not write AllowDrop for a rich text box; DragEnter and DragDrop need it.
+        txtMain.AllowDrop = True
         cSettingsW.ReadWindowSettings("Editor", Me, True)
     End Sub
 

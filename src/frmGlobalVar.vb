@@ -20,6 +20,10 @@ Public Class frmGlobalVar
     End Sub
 
     Private Sub frmVar_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ' Mono measures the form's font smaller than the designer's 8 x 20 and shrinks the form to
+        ' three quarters of its height, squashing its buttons; its scaling is undone. (Mono has
+        ' overwritten AutoScaleDimensions with its own by now.)
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Scale(New SizeF(8 / CurrentAutoScaleDimensions.Width, 20 / CurrentAutoScaleDimensions.Height))
         Me.TextBox1.Text = modGlobals.cGen.GlobalsToString()
         ' Caret at start, nothing selected.
         Me.TextBox1.Select(0, 0)

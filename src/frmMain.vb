@@ -86,6 +86,9 @@ Partial Friend Class frmMain
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         InitializeComponent()
+        ' Mono moves the Keyword Generator buttons with the tab page but not the suggestions box
+        ' above them, which then covers them; the box is kept ending 6 px above the buttons.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler cmdSuggest.Move, Sub() txtSuggested.Height = cmdSuggest.Top - 6 - txtSuggested.Top
     End Sub
 
 End Class

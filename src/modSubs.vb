@@ -25,7 +25,8 @@ Module modSubs
         ' The last include line, matched case-insensitively, becomes a variable, e.g.
         ' "[include=Menu.inc]" turns into "[var Content_File=Menu]".
         Dim i As Integer = strContent.LastIndexOf("[include=", StringComparison.OrdinalIgnoreCase)
-        If i < 0 Then Return strContent
+        ' Content without an include line comes back as it was.
+        If i < 0 Then Return strContent.Remove(strContent.Length - 1)
         Dim j As Integer = strContent.IndexOf(vbLf, i)
         If j <= 0 Then Return strContent
         Dim strOldVar As String = strContent.Substring(i, j - i)

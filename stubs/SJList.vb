@@ -241,7 +241,9 @@ Namespace LibSpacejockControls.CustomControls
             mStoredKey = If(mFocused Is Nothing, Nothing, mFocused.Key)
         End Sub
 
-        ''' <summary>Focuses the row whose key was stored (or the first row); selects it when nothing is selected.</summary>
+        ''' <summary>Focuses the row whose key was stored (or the first row). Once the window is idle it
+        ''' is selected too when nothing is selected by then, so a caller that selects rows right
+        ''' after a reload (the /AUTO /GEN start) keeps only its own.</summary>
         Public Sub RestoreFocused()
             Dim row As clsRow = Nothing
             If mStoredKey IsNot Nothing Then row = mItems(mStoredKey)
@@ -249,7 +251,11 @@ Namespace LibSpacejockControls.CustomControls
             If row Is Nothing Then Return
             mFocused = row
             mAnchor = row
-            If AllowSelectableRows AndAlso Not mItems.Rows.Any(Function(r) r.Selected) Then row.Selected = True
+            Dim SelectIt As Action = Sub()
+                                         If AllowSelectableRows AndAlso mItems.IndexOf(row) >= 0 AndAlso Not mItems.Rows.Any(Function(r) r.Selected) Then row.Selected = True
+                                         Invalidate()
+                                     End Sub
+            If IsHandleCreated Then BeginInvoke(SelectIt) Else SelectIt()
             EnsureVisible(mItems.IndexOf(row))
             Invalidate()
         End Sub

@@ -163,6 +163,8 @@ Public Class EditorTests
         Dim Ed = Open()
         Dim Files As New DataObject(DataFormats.FileDrop, {Path.Combine(Folder, "img", "a.png"), Path.Combine(Folder, "about.html")})
         Ui.Run(Sub()
+                   ' The window system delivers drops only to a box that accepts them.
+                   Assert.True(Ed.txtMain.AllowDrop)
                    Ed.txtMain.Select(0, 0)
                    Dim e As New DragEventArgs(Files, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
                    Raise(Ed.txtMain, "OnDragEnter", e)

@@ -208,6 +208,8 @@ Public Class MenuTests
         Prog.Click(f.EditGlobalVariablesToolStripMenuItem)
         Dim g = Application.OpenForms.OfType(Of frmGlobalVar).Last()
         Assert.Equal("SiteName, The Sample Site", g.TextBox1.Text.Trim())
+        ' Its buttons keep the designer's height, which shows their captions.
+        Assert.All({g.cmdApply, g.cmdSaveExit}, Sub(b) Assert.True(b.Height >= 26, b.Text))
         Ui.Run(Sub() g.TextBox1.Text = "[var SiteName=New Name]" & vbLf & "Other, a,b")
         Prog.Click(g.StripvarToolStripMenuItem)
         Prog.Click(g.cmdApply)
@@ -252,6 +254,7 @@ Public Class MenuTests
     Public Sub Debug_LogUnusedVariablesCopyTitleAndFixup()
         File.AppendAllText(Tpl("about"), "[var spare=1]")
         File.WriteAllText(Tpl("plain"), "[include=header.inc]" & vbLf & "[include=content_x.inc]" & vbLf)
+        File.WriteAllText(Tpl("bare"), "<p>x</p>" & vbLf)
         Dim f = Prog.Open(P)
         File.Delete(OpenedLog)
         Prog.Click(f.ViewLogFileToolStripMenuItem)
@@ -277,6 +280,8 @@ Public Class MenuTests
         Ui.Run(Sub() f.FixupAllToolStripMenuItem.PerformClick())
         Assert.EndsWith("[var Content_File=content_x]" & vbLf & vbLf & "[include=Content_Common.inc]", Text("plain"))
         Assert.EndsWith("[var Content_File=footer]" & vbLf & "[var spare=1]" & vbLf & vbLf & "[include=Content_Common.inc]", Text("about"))
+        ' A template without an include line is left as it was.
+        Assert.Equal("<p>x</p>" & vbLf, Text("bare"))
         Prog.Close(f)
     End Sub
 

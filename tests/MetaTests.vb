@@ -67,6 +67,9 @@ Public Class MetaTests
         Dim p As String = Make("", "Templates/s.en.template", "<html><head><title>Head Head</title></head><body><p>Garden roses, garden ROSES. Garden tulips daisy garden" &
                                    " <a href=""x.html"">linkword linkword</a></p></body></html>")
         Dim f = Prog.Open(p)
+        ' The suggestions box leaves its three buttons uncovered.
+        Ui.Run(Sub() f.TabControl1.SelectedTab = f.TabPage2)
+        Assert.All({f.cmdSuggest, f.Button3, f.cmdSetKwd}, Sub(b) Assert.False(b.Bounds.IntersectsWith(f.txtSuggested.Bounds), b.Text))
         Prog.SelectRows(f, "s.en")
         Prog.Click(f.cmdSuggest)
         Assert.NotNull(Page(p, "s.en.html"))

@@ -47,10 +47,11 @@ Public Class StartTests
     Public Sub Batch_GenGeneratesOnlyTheNamedPages()
         Dim Project As String = CopySample()
         Dim Folder As String = Path.GetDirectoryName(Project)
-        Dim p As Process = Launch(NewDataHome(), "/AUTO", Project, "/GEN", "about")
+        ' index is not the first row, which a fresh load shows highlighted.
+        Dim p As Process = Launch(NewDataHome(), "/AUTO", Project, "/GEN", "index")
         Assert.True(p.WaitForExit(90000))
-        Assert.True(File.Exists(Path.Combine(Folder, "about.html")))
-        Assert.False(File.Exists(Path.Combine(Folder, "index.html")))
+        Assert.True(File.Exists(Path.Combine(Folder, "index.html")))
+        Assert.False(File.Exists(Path.Combine(Folder, "about.html")))
     End Sub
 
     <Fact>
