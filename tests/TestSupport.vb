@@ -51,7 +51,7 @@ Public Module Ui
                                                       Failure = ex
                                                   End Try
                                               End Sub))
-        If Not Pending.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(RunSeconds)) Then Throw New TimeoutException("The window thread did not finish a step within " & RunSeconds & " s")
+        If Not Pending.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(RunSeconds)) Then Throw New TimeoutException("The window thread did not finish a step within " & RunSeconds & " s; windows open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType().Name & If(x.Modal, " (modal)", ""))))
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
     End Sub
 
