@@ -58,10 +58,14 @@ Public Class StartTests
     Public Sub Batch_MissingProjectSaysSoAndExits()
         Dim Folder As String = NewFolder()
         Dim p As Process = Launch(NewDataHome(), "/AUTO", Path.Combine(Folder, "missing.yGen2"))
-        ' The message box is the process's only window; Return answers it.
-        Dim Xdo As Process = Process.Start("xdotool", "search --sync --onlyvisible --pid " & p.Id & " --name yGen2 key Return")
-        Assert.True(Xdo.WaitForExit(60000))
-        Assert.True(p.WaitForExit(30000))
+        ' The message box is the process's only window; Return answers it. A key sent while the box
+        ' is still settling can be lost on a busy machine, so it is sent again.
+        Env.Xdo("search --sync --onlyvisible --pid " & p.Id & " --name yGen2")
+        For Attempt As Integer = 1 To 5
+            Env.Xdo("search --onlyvisible --pid " & p.Id & " --name yGen2 key Return")
+            If p.WaitForExit(5000) Then Exit For
+        Next
+        Assert.True(p.HasExited)
         Assert.Empty(Directory.GetFileSystemEntries(Folder))
     End Sub
 

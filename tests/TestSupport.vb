@@ -15,6 +15,10 @@ Public Module Ui
     Public ReadOnly Seen As New List(Of String)
     Private Const RunSeconds As Integer = 120, StepSeconds As Integer = 30
     Private Pending As IAsyncResult
+    ' libgdiplus can free a font twice when the garbage collector finalizes it (seen as a hung run:
+    ' a double free on the finalizer thread). Forms seen open are kept, so that their fonts are never
+    ' finalized, and each test starts with a collection while the window thread waits.
+    Private ReadOnly Kept As New HashSet(Of Form)
 
     Private Sub Start()
         If Host IsNot Nothing Then Exit Sub
@@ -81,6 +85,7 @@ Public Module Ui
         Dim Until As Date = Now.AddSeconds(StepSeconds)
         Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler T.Tick, Sub()
+                               Kept.UnionWith(Application.OpenForms.Cast(Of Form))
                                Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                Dim Changed As Boolean = Top IsNot Last
                                Last = Top
@@ -132,10 +137,13 @@ Public Module Ui
                     Answers.Clear()
                 End SyncLock
                 Answerer.Enabled = True
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             End Sub)
     End Sub
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
+        Kept.UnionWith(Application.OpenForms.Cast(Of Form))
         ' The modal window on top: one that a dialog opens comes after the dialog.
         For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If f.Modal AndAlso f.Visible Then

@@ -13,11 +13,13 @@ Public Class UploadTests
     Private Folder As String
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then
-            Ui.Run(Sub() Application.OpenForms.OfType(Of frmEditor).ToList().ForEach(Sub(e) e.Dispose()))
-            Prog.Close(f)
-        End If
-        Server.Dispose()
+        ' The server stops even when the window thread is stuck.
+        Using Server
+            If f IsNot Nothing Then
+                Ui.Run(Sub() Application.OpenForms.OfType(Of frmEditor).ToList().ForEach(Sub(e) e.Dispose()))
+                Prog.Close(f)
+            End If
+        End Using
     End Sub
 
     ''' <summary>
