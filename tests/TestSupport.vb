@@ -203,6 +203,9 @@ Public Module Env
     Private Count As Integer
 
     Sub New()
+        ' The window thread starts before any test process: once, under Mono, starting it after the
+        ' FTP server had started never returned.
+        Ui.Run(Sub() Return)
         Dim Bin As String = Path.Combine(Root, "bin")
         Directory.CreateDirectory(Bin)
         File.WriteAllText(Path.Combine(Bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & OpenedLog & "'" & vbLf)
