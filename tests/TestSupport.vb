@@ -15,6 +15,7 @@ Public Module Ui
     Public ReadOnly Seen As New List(Of String)
     Private Const RunSeconds As Integer = 120, StepSeconds As Integer = 30
     Private Pending As IAsyncResult
+    Private StartFailed As Boolean
     ' libgdiplus can free a font twice when the garbage collector finalizes it (seen as a hung run:
     ' a double free on the finalizer thread). Forms seen open are kept, so that their fonts are never
     ' finalized, and each test starts with a collection while the window thread waits.
@@ -22,6 +23,7 @@ Public Module Ui
 
     Private Sub Start()
         If Host IsNot Nothing Then Exit Sub
+        If StartFailed Then Throw New TimeoutException("The window thread did not start")
         Dim Ready As New ManualResetEvent(False)
         Dim T As New Thread(Sub()
                                 Host = New Form
@@ -32,8 +34,12 @@ Public Module Ui
                             End Sub)
         T.SetApartmentState(ApartmentState.STA)
         T.IsBackground = True
-        T.Start()
-        Ready.WaitOne()
+        ' Under Mono, Thread.Start now and then never returns (seen at the first test of a run; no
+        ' thread starts after that). It is called from a pool thread, so that the wait is bounded and
+        ' such a run ends at once with failures.
+        ThreadPool.QueueUserWorkItem(Sub(State) T.Start())
+        StartFailed = Not Ready.WaitOne(60000)
+        If StartFailed Then Throw New TimeoutException("The window thread did not start")
     End Sub
 
     ''' <summary>
@@ -203,9 +209,6 @@ Public Module Env
     Private Count As Integer
 
     Sub New()
-        ' The window thread starts before any test process: once, under Mono, starting it after the
-        ' FTP server had started never returned.
-        Ui.Run(Sub() Return)
         Dim Bin As String = Path.Combine(Root, "bin")
         Directory.CreateDirectory(Bin)
         File.WriteAllText(Path.Combine(Bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & OpenedLog & "'" & vbLf)
