@@ -15,31 +15,36 @@ Public Module Ui
     Public ReadOnly Seen As New List(Of String)
     Private Const RunSeconds As Integer = 120, StepSeconds As Integer = 30
     Private Pending As IAsyncResult
-    Private StartFailed As Boolean
+    Private StartFailure As Exception
     ' libgdiplus can free a font twice when the garbage collector finalizes it (seen as a hung run:
-    ' a double free on the finalizer thread). Forms seen open are kept, so that their fonts are never
-    ' finalized, and each test starts with a collection while the window thread waits.
-    Private ReadOnly Kept As New HashSet(Of Form)
+    ' a double free on the finalizer thread). Forms seen open, and every main window, are kept, so
+    ' that they are never finalized, and each test starts with a collection while the window thread
+    ' waits.
+    Friend ReadOnly Kept As New HashSet(Of Form)
 
     Private Sub Start()
         If Host IsNot Nothing Then Exit Sub
-        If StartFailed Then Throw New TimeoutException("The window thread did not start")
+        If StartFailure IsNot Nothing Then Throw New Exception("The window thread did not start", StartFailure)
         Dim Ready As New ManualResetEvent(False)
+        ' A window that cannot be made (such as "Could not open display") is the failure of every
+        ' later test, since WinForms does not start twice in one process.
         Dim T As New Thread(Sub()
-                                Host = New Form
-                                Dim h = Host.Handle
-                                Answerer = New System.Windows.Forms.Timer With {.Interval = 150, .Enabled = True}
+                                Try
+                                    Dim f As New Form
+                                    Dim h = f.Handle
+                                    Answerer = New System.Windows.Forms.Timer With {.Interval = 150, .Enabled = True}
+                                    Host = f
+                                Catch ex As Exception
+                                    StartFailure = ex
+                                End Try
                                 Ready.Set()
-                                Application.Run()
+                                If Host IsNot Nothing Then Application.Run()
                             End Sub)
         T.SetApartmentState(ApartmentState.STA)
         T.IsBackground = True
-        ' Under Mono, Thread.Start now and then never returns (seen at the first test of a run; no
-        ' thread starts after that). It is called from a pool thread, so that the wait is bounded and
-        ' such a run ends at once with failures.
-        ThreadPool.QueueUserWorkItem(Sub(State) T.Start())
-        StartFailed = Not Ready.WaitOne(60000)
-        If StartFailed Then Throw New TimeoutException("The window thread did not start")
+        T.Start()
+        If Not Ready.WaitOne(60000) Then StartFailure = New TimeoutException("No window within 60 s")
+        If StartFailure IsNot Nothing Then Throw New Exception("The window thread did not start", StartFailure)
     End Sub
 
     ''' <summary>
@@ -300,6 +305,7 @@ Public Module Prog
                    colUnusedVars.Clear()
                    colEditing.Clear()
                    f = New frmMain
+                   Ui.Kept.Add(f)
                    f.Show()
                    If Project <> "" Then
                        ProjectFile = Project
@@ -309,8 +315,18 @@ Public Module Prog
         Return f
     End Function
 
+    ''' <summary>
+    ''' Disposes the window, its tool strips' hosted controls (the progress bars) first: Mono destroys
+    ''' a window's handle before its controls, and a host then leaves its control undisposed, so
+    ''' that the control's back buffer is later freed by the finalizer thread, outside the X lock.
+    ''' </summary>
     Friend Sub Close(f As Form)
-        Ui.Run(Sub() f.Dispose())
+        Ui.Run(Sub()
+                   For Each h In Ui.AllControls(f).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.OfType(Of ToolStripControlHost)).ToList()
+                       h.Dispose()
+                   Next
+                   f.Dispose()
+               End Sub)
     End Sub
 
     Public Function CallPrivate(Target As Object, Name As String, ParamArray Args() As Object) As Object
