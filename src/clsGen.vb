@@ -215,8 +215,8 @@ Public Class clsGen
 		If Instr(TemplateData, "$", CompareMethod.Text) > 0 Then
 			TemplateData = Replace(TemplateData, "$GENERATOR", "yGen " & Compat.App.Version())
 			TemplateData = Replace(TemplateData, "$AUTHOR", "yGen User")
-			TemplateData = Replace(TemplateData, "$FILECREATE", Format(cFile.FileModifiedDate(InputFilename), "yyyyMMdd") & ";" & Format(cFile.FileModifiedDate(InputFilename), "HHMM0000"))
-			TemplateData = Replace(TemplateData, "$FILECHANGE", Format(Now, "yyyyMMdd") & ";" & Format(Now, "HHMM0000"))
+			TemplateData = Replace(TemplateData, "$FILECREATE", Format(cFile.FileModifiedDate(InputFilename), "yyyyMMdd") & ";" & Format(cFile.FileModifiedDate(InputFilename), "HHmm0000"))
+			TemplateData = Replace(TemplateData, "$FILECHANGE", Format(Now, "yyyyMMdd") & ";" & Format(Now, "HHmm0000"))
 			TemplateData = Replace(TemplateData, "$MM", Format(Now, "MM"))
 			TemplateData = Replace(TemplateData, "$DD", Format(Now, "dd"))
 			TemplateData = Replace(TemplateData, "$YYYY", Format(Now, "yyyy"))
@@ -423,6 +423,8 @@ Public Class clsGen
 				' The slice includes the open bracket, and the Trim after it removes the brackets.
 				Varname = Mid(strText, p1, p2 - p1).Trim
 				Varname = Varname.Trim(CChar(OpenBracket), CChar(CloseBracket))
+				' The use is replaced as written, so "[name ]" is replaced as well as "[name]".
+				Dim VarUse As String = Mid(strText, p1, p2 - p1 + 1)
 
 				' Variables declared in the page take precedence over project globals. Names found
 				' in neither are left in the text.
@@ -442,14 +444,14 @@ Public Class clsGen
 						End If
 					End If
 
-					strText = Replace(strText, OpenBracket & Varname & CloseBracket, val)
+					strText = Replace(strText, VarUse, val)
 					' The search resumes at the same spot, so brackets inside the inserted value
 					' are scanned as well.
 					p1 = Instr(p1, strText, OpenBracket, CompareMethod.Text)
 					If colUnusedVars.Contains(Varname) Then colUnusedVars.Remove(Varname)
 
 				ElseIf colGlobals.Contains(Varname) Then
-					strText = Replace(strText, OpenBracket & Varname & CloseBracket, colGlobals(Varname).Value)
+					strText = Replace(strText, VarUse, colGlobals(Varname).Value)
 					p1 = Instr(p1, strText, OpenBracket, CompareMethod.Text)
 					If colUnusedVars.Contains(Varname) Then colUnusedVars.Remove(Varname)
 				Else

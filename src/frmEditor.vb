@@ -177,7 +177,7 @@ Friend Class frmEditor
             Do
                 ' Each search resumes after the last "</a>". If a link had no "</a>", Match is 0,
                 ' so the search restarts at the top and finds a link before the last ">" seen.
-                ' That sets BadLink and ends the loop.
+                ' That sets BadLink and ends the loop, as does a link with no ">" after it.
                 Loc = InStr(Match + 1, TB.Text, "<a href", vbTextCompare)
                 If Loc < Match1 Then
                     If Loc <> 0 Then
@@ -197,6 +197,9 @@ Friend Class frmEditor
                             TB.SelectionColor = Color.Blue
                             TB.SelectionFont = blueFont
                         End If
+                    Else
+                        BadLink = True
+                        Loc = 0
                     End If
                 End If
 
@@ -258,6 +261,10 @@ Friend Class frmEditor
                     EndLoc = InStr(StartLoc + 1, TB.Text, ENdTAG, vbTextCompare)
 
                     If EndLoc > 0 Then
+                        ' Each tag starts with no colour, so one without a color attribute shows
+                        ' WindowText.
+                        sColour = ""
+                        Colour = SystemColors.WindowText
                         ' get start tag
                         sTag = Mid(TB.Text, StartLoc, StartPos - StartLoc)
                         sTag = Mid(sTag, Len(StartTag) + 1)
@@ -419,7 +426,7 @@ Friend Class frmEditor
 
     Private Sub SaveAndClose()
         Try
-            SaveCurrent()
+            If Not SaveCurrent() Then Exit Sub
             ' The form is hidden, not closed, so the instance can be shown again. Any exception in
             ' this method is dropped.
             Me.Hide()
@@ -499,6 +506,7 @@ Friend Class frmEditor
             ' Replacing the Rtf loses the caret, so the position saved at the start is restored
             ' below. SelectionLength is cleared before SelectionStart is set.
             txtMain.Rtf = TB.Rtf
+            TB.Dispose()
 
             txtMain.SelectionLength = 0
             txtMain.SelectionStart = Pos
@@ -787,12 +795,12 @@ Friend Class frmEditor
     ''' the parent's filename, so it bubbles to the top-level template.
     ''' </summary>
     Private Sub Editor_CompileAndPreview(ByVal Filename As String)
-        SaveCurrent()
+        If Not SaveCurrent() Then Exit Sub
         RaiseEvent CompileAndPreview(CurrentFilename)
     End Sub
 
     Private Sub Editor_Compile(ByVal Filename As String)
-        SaveCurrent()
+        If Not SaveCurrent() Then Exit Sub
         RaiseEvent Compile(CurrentFilename)
     End Sub
 
@@ -801,13 +809,13 @@ Friend Class frmEditor
     ''' handler ignore it. Compile is raised before Upload.
     ''' </summary>
     Private Sub Editor_Upload()
-        SaveCurrent()
+        If Not SaveCurrent() Then Exit Sub
         RaiseEvent Compile(CurrentFilename)
         RaiseEvent Upload(ParentTemplate)
     End Sub
 
     Private Sub cmdPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPreview.Click
-        SaveCurrent()
+        If Not SaveCurrent() Then Exit Sub
         RaiseEvent CompileAndPreview(CurrentFilename)
     End Sub
 
@@ -1110,7 +1118,7 @@ Friend Class frmEditor
     End Sub
 
     Private Sub cmdGenerate_Click(sender As Object, e As EventArgs) Handles cmdGenerate.Click
-        SaveCurrent()
+        If Not SaveCurrent() Then Exit Sub
         RaiseEvent Compile(CurrentFilename)
     End Sub
 
@@ -1188,16 +1196,21 @@ Friend Class frmEditor
     End Sub
 
 
-    Private Sub SaveCurrent()
+    ''' <summary>
+    ''' A failed save is shown and returns False, so that callers neither close nor compile.
+    ''' </summary>
+    Private Function SaveCurrent() As Boolean
         Try
             ' LoadedVersion is only updated when the write succeeds, so a failed save still
             ' prompts on exit.
             cFile.WriteTextFile(CurrentFilename, txtMain.Text, False)
             LoadedVersion = txtMain.Text
+            Return True
         Catch ex As Exception
-            cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            modShowError.LogAndShow(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            Return False
         End Try
-    End Sub
+    End Function
 
     Private Sub tsbRand_Click(sender As Object, e As EventArgs) Handles tsbRand.Click
         FormatSelected(txtMain, "[var R=random(0,5)]", "")
@@ -1268,7 +1281,7 @@ Friend Class frmEditor
     Private Sub cmdTemp_Click(sender As Object, e As EventArgs) Handles cmdTemp.Click
         ' This saves and compiles, then uploads ParentTemplate, the top-level template, not this
         ' file.
-        SaveCurrent()
+        If Not SaveCurrent() Then Exit Sub
         RaiseEvent Compile(CurrentFilename)
         RaiseEvent Upload(ParentTemplate)
     End Sub

@@ -77,22 +77,11 @@ Partial Friend Class frmMain
 
                                 If Trim(strCurrent) <> "" Then
 
-                                    If InStr(strCurrent, vbCr) > 0 Then
-                                        strLines = Split(strCurrent, vbCrLf)
+                                    ' CRs are stripped as for the list file, so CRLF and LF
+                                    ' files both work.
+                                    If InStr(strCurrent, vbLf) > 0 Then
+                                        strLines = Split(Replace(strCurrent, vbCr, ""), vbLf)
                                         strAppVersion = Trim(strLines(0))
-                                        strInfo = Split(strAppVersion, ".")
-                                        MajorVer = strInfo(0)
-                                        MinorVer = strInfo(1)
-                                        If UBound(strInfo) > 1 Then
-                                            RevisionVer = strInfo(2)
-                                        Else
-                                            RevisionVer = CStr(0)
-                                        End If
-                                        If UBound(strInfo) > 2 Then
-                                            BuildVer = strInfo(3)
-                                        Else
-                                            BuildVer = CStr(0)
-                                        End If
 
                                         strURL = Trim(strLines(1))
                                         ' @@@ in the URL line becomes the version with its dots
@@ -101,6 +90,25 @@ Partial Friend Class frmMain
                                     Else
                                         strAppVersion = strCurrent
                                         strURL = ""
+                                    End If
+                                    ' A version of one line without a line break has its parts
+                                    ' too, and a missing part is 0.
+                                    strInfo = Split(strAppVersion, ".")
+                                    MajorVer = strInfo(0)
+                                    If UBound(strInfo) > 0 Then
+                                        MinorVer = strInfo(1)
+                                    Else
+                                        MinorVer = CStr(0)
+                                    End If
+                                    If UBound(strInfo) > 1 Then
+                                        RevisionVer = strInfo(2)
+                                    Else
+                                        RevisionVer = CStr(0)
+                                    End If
+                                    If UBound(strInfo) > 2 Then
+                                        BuildVer = strInfo(3)
+                                    Else
+                                        BuildVer = CStr(0)
                                     End If
 
                                     'replace day, month, year
@@ -227,6 +235,8 @@ Partial Friend Class frmMain
         Dim strLastFilename As String = "New.template"
         Dim strResult2 As String
 
+        ' The focused template is the one copied; with none there is nothing to copy.
+        If ListFiles.FocusedItem Is Nothing Then Exit Sub
         If Not ListFiles.FocusedItem Is Nothing Then strLastFilename = ListFiles.FocusedItem.Tag
 
         strResult2 = o.GetOutputFilename("Enter the new template filename", IO.Path.Combine(cPaths.ProjectPath(), "Templates"), strLastFilename, "*.template", "yGen Template (*.template)|*.template|PHP file (*.php)|*.php|ASP file (*.asp)|*.asp|HTML file (*.html)|*.html|HTM file (*.htm)|*.htm", True)
@@ -289,6 +299,7 @@ Partial Friend Class frmMain
         Else
             cGen.ClearProject()
             ProjectFile = ""
+            DisplayProject()
         End If
     End Sub
 

@@ -152,7 +152,7 @@ Partial Friend Class frmMain
                 ctrl.Enabled = True
             End If
             If TypeOf ctrl Is TextBox Then
-                ctrl.Readonly = True
+                ctrl.Readonly = False
             End If
         Next
         Me.ResumeLayout()
@@ -180,7 +180,7 @@ L0:
                     ctrl.Enabled = False
                 End If
                 If TypeOf ctrl Is TextBox Then
-                    ctrl.readonly = False
+                    ctrl.readonly = True
                 End If
             Next
             Me.ResumeLayout()
@@ -431,10 +431,11 @@ L0:
             End If
 
             ' With WithMore and fewer than 25 hits, the threshold rises by 2 and the scan runs
-            ' once more.
+            ' once more on an empty list.
             If WithMore And idx < 25 And ReadAgain Then
                 ReadAgain = False
                 iTimes = iTimes + 2
+                sText = ""
                 GoTo trynext
             End If
             Exit Do

@@ -171,7 +171,7 @@ Partial Class frmMain
         End Try
 
 ExitSub:
-        AddFTPHandlers(FluentFtp)
+        RemoveFTPHandlers(FluentFtp)
 HideProgress:
         tsbFTPProgress.Visible = False
         FinishedTask()
@@ -701,7 +701,7 @@ HideProgress:
             End If
 
             'reconstruct the var
-            TemplateContent = TemplateContent.Substring(0, strPositionVarStart) & MakeVarDec("pagekeywords", strKeywordsString) & vbCrLf & vbCrLf & TemplateContent.Substring(strPositionVarStart + 1)
+            TemplateContent = TemplateContent.Substring(0, strPositionVarStart) & MakeVarDec("pagekeywords", strKeywordsString) & vbCrLf & vbCrLf & TemplateContent.Substring(strPositionVarStart)
             ' Collapses the extra blank line that the inserted declaration can leave.
             TemplateContent = Replace(TemplateContent, vbCrLf & vbCrLf & vbCrLf, vbCrLf & vbCrLf)
 

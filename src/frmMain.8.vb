@@ -49,7 +49,7 @@ Partial Friend Class frmMain
             Next
             ContentPart = cText.CollectionToCommaDelimitedString(tc)
             'insert new keywords without the selected one
-            fc = fc.Substring(0, ndx) & MakeVarDec("pagekeywords", ContentPart) & vbLf & vbLf & fc.Substring(ndx + 1)
+            fc = fc.Substring(0, ndx) & MakeVarDec("pagekeywords", ContentPart) & vbLf & vbLf & fc.Substring(ndx)
             ' The whole template file is rewritten for each selected item.
             cFile.WriteAsciiForced(fn, fc)
         Next

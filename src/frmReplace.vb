@@ -156,6 +156,10 @@ Friend Class frmReplace
                         MsgBox("You can only specify one wildcard per search/replace string")
                         Exit Sub
                     End If
+                Else
+                    NormalMouse()
+                    MsgBox("A wildcard in the replace string needs one in the search string")
+                    Exit Sub
                 End If
 
                 pNew = InStr(replaceWith, "*")
@@ -186,13 +190,15 @@ Friend Class frmReplace
                     Fx = Mid(filein, wcounter, lenpp - wcounter)
                     fileL = SearchL & Fx & SearchR
                     fileR = ReplaceL & Fx & ReplaceR
+                    ' A replacement without a wildcard replaces the whole match.
+                    If pNew = 0 Then fileR = replaceWith
 
                     ' This replaces every copy of that exact expansion in the file, ignoring case.
                     If WithReplace Then filein = Replace(filein, fileL, fileR, 1, -1, CompareMethod.Text)
                     ' This is set on test runs too, so the file is still counted and listed.
                     f = True
-                    'Let it find multiple occurrences
-                    found = InStr(found + Len(replaceWith), filein, SearchL, CompareMethod.Binary)
+                    'Let it find multiple occurrences, after the text now standing at found
+                    found = InStr(found + Len(If(WithReplace, fileR, fileL)), filein, SearchL, CompareMethod.Text)
                 Loop
             Else
                 found = InStr(1, filein, search, CompareMethod.Text)

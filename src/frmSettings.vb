@@ -44,6 +44,7 @@ Friend Class frmSettings
 		Dim f As New LibSpacejockWin.frmProxy
 
         f.ShowDialog()
+        f.Dispose()
 	End Sub
 
 	
@@ -52,6 +53,7 @@ Friend Class frmSettings
 		Dim f As New frmExternalIncludes
 		
 		f.ShowDialog()
+		f.Dispose()
 	End Sub
 	
     Private Sub frmSettings_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -388,6 +388,17 @@ Public Class EditorTests
         Assert.Contains("<b>Welcome to</b>", Env.Read(Folder, "Templates/index.template"))
         Assert.Contains("<p><b>Welcome to</b> The Sample Site.", Env.Read(Folder, "index.html"))
         Assert.True(Ed.Visible)
+
+        ' A save that fails is reported, and neither builds the page nor closes the editor.
+        File.Delete(Path.Combine(Folder, "Templates", "index.template"))
+        Directory.CreateDirectory(Path.Combine(Folder, "Templates", "index.template"))
+        File.Delete(Path.Combine(Folder, "index.html"))
+        Dim Seen As Integer = Ui.Seen.Count
+        Prog.Click(Ed.cmdGenerate)
+        Prog.Click(Ed.cmdSave)
+        Assert.Equal(Seen + 2, Ui.Seen.Count)
+        Assert.False(File.Exists(Path.Combine(Folder, "index.html")))
+        Assert.True(Ed.Visible)
     End Sub
 
     <Fact>
@@ -411,9 +422,12 @@ Public Class EditorTests
 
     <Fact>
     Public Sub Markup_ColoursEachKindOfTag()
+        Ui.Seen.Clear()
         Dim Ed = Open("[var v=1]" & vbLf & "[includeif w,a.inc] [includenot w,a.inc] [tags=x] <b>bold</b> [v] [SiteName]" & vbLf &
                       "<font color='#F80'>short</font><font color=""#FF0800"">long</font><font color=red>named</font>" & vbLf &
-                      "<a href='x.html'>link</a> <link href='s.css'> <!-- <h1>gone</h1> -->" & vbLf)
+                      "<a href='x.html'>link</a> <link href='s.css'> <!-- <h1>gone</h1> -->" & vbLf & "<a href")
+        ' A link still being typed, with no ">" after it, is reported as unclosed.
+        Assert.Contains(Ui.Seen, Function(s) s.Contains("HREF tags have not been closed"))
         Assert.Equal(IncludeIfColour, ColourOf(Ed, "[includeif w,a.inc]"))
         Assert.Equal(IncludeNotColour, ColourOf(Ed, "[includenot w,a.inc]"))
         Assert.Equal(TagColour, ColourOf(Ed, "[tags=x]"))

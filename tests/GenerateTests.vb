@@ -98,11 +98,13 @@ Public Class GenerateTests
     <Fact>
     Public Sub Variables_PageOverGlobalNestedLaterDeclarationsIncludesRandomAndConstants()
         Dim p As String = Make("", "Templates/v.template", "[var Site=Local][var n=1][var n=2][var greet=Hello {who}][var who=World]" &
-                "[var dice=Random(4,4)][include=setvar.inc][Site]|[n]|[greet]|[dice]|[unknown]|{fromInc}|$FULLURL",
+                "[var dice=Random(4,4)][include=setvar.inc][Site]|[n]|[greet]|[dice]|[unknown]|{fromInc}|$FULLURL|[n ]|$FILECREATE",
             "Includes/setvar.inc", "[var fromInc=inc]")
         Dim f = Prog.Open(p)
+        ' The create placeholder gives the template's date and time, minutes included.
+        File.SetLastWriteTime(Path.Combine(Path.GetDirectoryName(p), "Templates", "v.template"), New Date(2020, 1, 2, 3, 4, 5))
         cGen.ParseTemplateFile(Path.Combine(Path.GetDirectoryName(p), "Templates", "v.template"), True)
-        Assert.Equal("Local|2|Hello World|4|[unknown]|inc|http://www.example.com/v.html", Page(p, "v.html"))
+        Assert.Equal("Local|2|Hello World|4|[unknown]|inc|http://www.example.com/v.html|2|20200102;03040000", Page(p, "v.html"))
         Prog.Close(f)
     End Sub
 

@@ -34,6 +34,15 @@ Public Class MenuTests
         Ui.Drive(Sub() Prog.Click(f.mnuNewTemplate), Typed(Tpl("fresh")))
         Assert.Equal("", Text("fresh"))
 
+        ' With no template focused there is nothing to copy, and no name is asked for.
+        Ui.Run(Sub()
+                   f.ListFiles.DeselectAll(False)
+                   f.ListFiles.FocusedItem = Nothing
+               End Sub)
+        Dim Asked As Integer = Ui.Seen.Count
+        Prog.Click(f.mnuCopyTemplate)
+        Assert.Equal(Asked, Ui.Seen.Count)
+
         ' The copy takes the focused template's text and its compiled extension.
         Ui.Run(Sub() cProject.sSet("Ext_about", ".php"))
         Prog.SelectRows(f, "about")
@@ -79,7 +88,7 @@ Public Class MenuTests
 
     <Fact>
     Public Sub Template_AddAndRemoveKeywords()
-        File.WriteAllText(Tpl("index"), "[var pagekeywords=a,b]" & vbLf & "<p>x</p>")
+        File.WriteAllText(Tpl("index"), "[var pagekeywords=a,b]" & vbCrLf & "<p>x</p>")
         Dim f = Prog.Open(P)
         Prog.SelectRows(f, "about", "index")
         Ui.Drive(Sub() Prog.Click(f.AddKeywordsToSelectedTemplatesToolStripMenuItem), Typed("b, c"))
@@ -93,7 +102,7 @@ Public Class MenuTests
         Dim About As String = Text("about")
         Prog.SelectRows(f, "index", "about")
         Ui.Drive(Sub() Prog.Click(f.RemoveKeywordFromSelectedTemplatesToolStripMenuItem), Typed("B"))
-        Assert.StartsWith("[var pagekeywords=a,c]" & vbLf & vbLf, Text("index"))
+        Assert.Equal("[var pagekeywords=a,c]" & vbLf & vbLf & vbCrLf & vbCrLf & "<p>x</p>", Text("index"))
         Assert.Equal(About, Text("about"))
         Prog.Close(f)
     End Sub
@@ -180,6 +189,22 @@ Public Class MenuTests
         Ui.Run(Sub() r.txtOld.Text = "*h2")
         Prog.Click(r.cmdFindOnly)
         Assert.Contains("Wildcard cannot be first or last character in search string", Ui.Seen.Last())
+
+        ' Every match is replaced, whatever its case; a replacement without a wildcard replaces the
+        ' whole match; a wildcard only in the replacement is refused.
+        Dim Other As String = NewFolder()
+        File.WriteAllText(Path.Combine(Other, "w.txt"), "<h1>a</h1><H1>b</H1>")
+        For Each Pair In {({"<h1>*</h1>", "[*]"}, "[a][b]"), ({"[*]", "T"}, "TT"), ({"T", "x*y"}, "TT")}
+            Ui.Run(Sub()
+                       r.txtSourcePath.Text = Other
+                       r.txtOld.Text = Pair.Item1(0)
+                       r.txtNew.Text = Pair.Item1(1)
+                   End Sub)
+            Ui.Answer("Yes")
+            Prog.Click(r.cmdGo)
+            Assert.Equal(Pair.Item2, File.ReadAllText(Path.Combine(Other, "w.txt")))
+        Next
+        Assert.Contains("needs one in the search string", Ui.Seen.Last())
         Prog.Close(r)
         Prog.Close(f)
     End Sub

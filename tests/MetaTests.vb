@@ -76,11 +76,11 @@ Public Class MetaTests
         Assert.Equal("Garden,roses", f.txtSuggested.Text)
         Ui.Run(Sub() f.txtSuggested.Text = "")
         Prog.Click(f.Button3)
-        ' More goes on from the Suggest list with a second, higher threshold.
-        Assert.StartsWith("Garden,roses", f.txtSuggested.Text)
-        Assert.NotEqual("Garden,roses", f.txtSuggested.Text)
+        ' More scans again with a threshold two higher, and lists each word once.
+        Assert.Equal("Garden", f.txtSuggested.Text)
+        Ui.Run(Sub() f.txtSuggested.Text = "Garden,roses")
         Prog.Click(f.cmdSetKwd)
-        Assert.StartsWith("Garden; roses", f.txtKeywords.Text)
+        Assert.Equal("Garden; roses", f.txtKeywords.Text)
         Prog.Close(f)
     End Sub
 

@@ -18,6 +18,7 @@ Public Class ProjectTests
         Assert.False(File.Exists(Other))
         Assert.Equal("", ProjectFile)
         Assert.False(ProjectLoaded)
+        Assert.False(f.mnuTools.Enabled)
         Prog.Close(f)
     End Sub
 

@@ -52,12 +52,15 @@ Public Class VersionFileTests
         Put(Folder, "t.tpl", "$FILE|$APPMAJOR.$APPMINOR.$APPREVISION.$APPBUILD|$date|$DAY/$MONTH/$YEAR|$URL" & vbCrLf & "$DETAILS")
         Current(Folder, "V", "2.5.1" & vbCrLf & "http://x.test/app@@@.zip" & vbCrLf, "Fixed A" & vbCrLf & "Fixed B")
         Current(Folder, "W", "3.1.0.7" & vbCrLf, "Line 1")
-        Put(Folder, "IniFiles.txt", "a.inc, t.tpl, V/current.txt, True" & vbCrLf & "b.inc, t.tpl, W/current.txt, False" & vbCrLf)
+        Current(Folder, "X", "4.2", "")
+        Put(Folder, "IniFiles.txt", "a.inc, t.tpl, V/current.txt, True" & vbCrLf & "b.inc, t.tpl, W/current.txt, False" & vbCrLf & "c.inc, t.tpl, X/current.txt, False")
         Dim f = Prog.Open(Project)
         Try
             Ui.Run(Sub() Prog.CallPrivate(f, "GenerateVersionFiles"))
             Assert.Equal("2.5.1|2.5.1.0|Mar 05, 2024|05/03/2024|http://x.test/app251.zip<BR>Fixed A<BR>Fixed B", Read(Folder, "Includes/a.inc"))
             Assert.Equal("3.1.0.7|3.1.0.7|Mar 05, 2024|05/03/2024|$URL" & vbCrLf & "Line 1", Read(Folder, "Includes/b.inc"))
+            ' A version file of one line without a line break gives its own version parts.
+            Assert.Equal("4.2|4.2.0.0|Mar 05, 2024|05/03/2024|$URL" & vbCrLf, Read(Folder, "Includes/c.inc"))
             ' An include newer than its current-version file is left alone.
             Put(Folder, "Includes/a.inc", "kept")
             Ui.Run(Sub() Prog.CallPrivate(f, "GenerateVersionFiles"))
