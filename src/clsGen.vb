@@ -130,8 +130,9 @@ Public Class clsGen
 							Tag = Replace(Tag, "/", "\")
 							imgFilename = cFile.FileOnly(Tag)
 							If imgFilename <> "" Then
-								' The alt text is inserted just before ">", and Mid from P3 keeps
-								' the ">".
+								' The alt text is inserted just before ">", or before the "/" of
+								' "/>", and Mid from P3 keeps them.
+								If Mid(strTemp, P3 - 1, 1) = "/" Then P3 = P3 - 1
 								strTemp = Left(strTemp, P3 - 1) & " alt='" & imgFilename & "'" & Mid(strTemp, P3)
 								Changes = True
 							End If

@@ -538,7 +538,7 @@ Friend Class frmEditor
                 Filename = Replace(Filename, cPaths.ProjectPath, "", , , vbTextCompare)
                 Filename = Replace(Filename, "\", "/", , , vbBinaryCompare)
 
-                If InStr(1, ".jpg.png.gif", cFile.ExtOnly(Filename), vbTextCompare) > 0 Then
+                If cFile.ExtOnly(Filename) <> "" And InStr(1, ".jpg.png.gif", cFile.ExtOnly(Filename), vbTextCompare) > 0 Then
                     strFile = "<img src='@' alt='#'>" & vbCrLf
                 Else
                     strFile = "<a href='@' title='#'>link text</a>" & vbCrLf
@@ -782,8 +782,15 @@ Friend Class frmEditor
     End Sub
 
     Private Sub Editor_Finished(Filename As String)
-        ' The child is removed by the filename it raised, then this editor is brought back.
+        ' The child is removed by the filename it raised and disposed, then this editor is
+        ' brought back.
+        Dim Child As frmEditor = colEditing(Filename)
+        RemoveHandler Child.CompileAndPreview, AddressOf Editor_CompileAndPreview
+        RemoveHandler Child.Compile, AddressOf Editor_Compile
+        RemoveHandler Child.Upload, AddressOf Editor_Upload
+        RemoveHandler Child.Finished, AddressOf Editor_Finished
         colEditing.Remove(Filename)
+        Child.Dispose()
         Me.Show()
         Me.BringToFront()
 

@@ -466,11 +466,11 @@ L0:
         Try
             ListFiles.DeselectAll(False)
             ' This selects only the row for the edited template, so UploadSelected sends just that
-            ' file. Errors are discarded.
+            ' file. Errors are logged and shown.
             ListFiles.FocusRowByKey(cFile.FileOnly(cFile.FileWithoutExt(ParentTemplateFilename)), True)
             UploadSelected()
         Catch ex As Exception
-
+            modShowError.LogAndShow(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
     End Sub
 

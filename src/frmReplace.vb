@@ -202,7 +202,7 @@ Friend Class frmReplace
                 Loop
             Else
                 found = InStr(1, filein, search, CompareMethod.Text)
-                If found > 0 Then
+                If found > 0 And search <> "" Then
                     ' On a test run this edit stays in memory and is dropped, because only a
                     ' replace run writes the file.
                     filein = Replace(filein, search, replaceWith, 1, -1, CompareMethod.Text)
