@@ -237,7 +237,7 @@ Partial Friend Class frmMain
 
         ' The focused template is the one copied; with none there is nothing to copy.
         If ListFiles.FocusedItem Is Nothing Then Exit Sub
-        If Not ListFiles.FocusedItem Is Nothing Then strLastFilename = ListFiles.FocusedItem.Tag
+        strLastFilename = ListFiles.FocusedItem.Tag
 
         strResult2 = o.GetOutputFilename("Enter the new template filename", IO.Path.Combine(cPaths.ProjectPath(), "Templates"), strLastFilename, "*.template", "yGen Template (*.template)|*.template|PHP file (*.php)|*.php|ASP file (*.asp)|*.asp|HTML file (*.html)|*.html|HTM file (*.htm)|*.htm", True)
         If strResult2 = "" Then Exit Sub
