@@ -37,64 +37,64 @@ Partial Friend Class frmMain
         '"File" = the name of the Template and any other files
         '@@@ the number. @@-1 the previous, @@+1 the next
 
-        Dim def As String = ""
+        Dim SourceText As String = ""
         Dim Copy As String = ""
         Dim i As Short = 0
-        Dim RemainingFilename As String
+        Dim SourceFilename As String
         ' Two-digit numbering ("01".."53") holds only while this stays below 100.
         Const NumFiles As Short = 53
 
 
-        RemainingFilename = Path.Combine(cPaths.ProjectPath, "Hal1Sample_@@@.template")
-        If cFile.FileExists(RemainingFilename) = False Then
-            MsgBox("You need to create a file called " & RemainingFilename, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        SourceFilename = Path.Combine(cPaths.ProjectPath, "Hal1Sample_@@@.template")
+        If cFile.FileExists(SourceFilename) = False Then
+            MsgBox("You need to create a file called " & SourceFilename, MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Exit Sub
         End If
 
-        If MsgBox("Copies " & cFile.FileOnly(RemainingFilename) & " to files from '" & 1 & ".template' up to '" & NumFiles & ".template', and replaces any '@@@' in the files with the same number. Go ahead?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+        If MsgBox("Copies " & cFile.FileOnly(SourceFilename) & " to files from '" & 1 & ".template' up to '" & NumFiles & ".template', and replaces any '@@@' in the files with the same number. Go ahead?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
 
         'first process the .template files
-        cFile.LoadTextFile(RemainingFilename, def, False)
+        cFile.LoadTextFile(SourceFilename, SourceText, False)
         For i = 1 To NumFiles
             ' "@@@" is replaced before the "@@-1"/"@@+1" markers. For i = 1, "@@-1" becomes "00",
             ' and for i = 53, "@@+1" becomes "54", numbers that have no file here.
-            Copy = Replace(def, "@@@", Format$(i, "00"))
+            Copy = Replace(SourceText, "@@@", Format$(i, "00"))
             Copy = Replace(Copy, "@@-1", Format$(i - 1, "00"))
             Copy = Replace(Copy, "@@+1", Format$(i + 1, "00"))
 
             ' Every "@@@" in the full path is replaced, so a "@@@" in the project folder name
             ' would change the output folder too.
-            cFile.WriteTextFile(Replace(RemainingFilename, "@@@", Format$(i, "00")), Copy, False)
+            cFile.WriteTextFile(Replace(SourceFilename, "@@@", Format$(i, "00")), Copy, False)
         Next
         'And the content .inc files
-        RemainingFilename = Path.Combine(cPaths.ProjectPath, "content_Hal1Sample_@@@.inc")
+        SourceFilename = Path.Combine(cPaths.ProjectPath, "content_Hal1Sample_@@@.inc")
         ' The .template copies are already written by this point. A missing include stops here
         ' without removing them.
-        If cFile.FileExists(RemainingFilename) = False Then
-            MsgBox("I can't see " & RemainingFilename)
+        If cFile.FileExists(SourceFilename) = False Then
+            MsgBox("I can't see " & SourceFilename)
             Exit Sub
         End If
-        cFile.LoadTextFile(RemainingFilename, def, False)
+        cFile.LoadTextFile(SourceFilename, SourceText, False)
         For i = 1 To NumFiles
-            Copy = Replace(def, "@@@", Format$(i, "00"))
+            Copy = Replace(SourceText, "@@@", Format$(i, "00"))
             Copy = Replace(Copy, "@@-1", Format$(i - 1, "00"))
             Copy = Replace(Copy, "@@+1", Format$(i + 1, "00"))
-            cFile.WriteTextFile(Replace(RemainingFilename, "@@@", Format$(i, "00")), Copy, False)
+            cFile.WriteTextFile(Replace(SourceFilename, "@@@", Format$(i, "00")), Copy, False)
         Next
 
         'Header files
-        RemainingFilename = Path.Combine(cPaths.ProjectPath, "header_Hal1Sample_@@@.inc")
-        If cFile.FileExists(RemainingFilename) = False Then
-            MsgBox("I can't see " & RemainingFilename)
+        SourceFilename = Path.Combine(cPaths.ProjectPath, "header_Hal1Sample_@@@.inc")
+        If cFile.FileExists(SourceFilename) = False Then
+            MsgBox("I can't see " & SourceFilename)
             Exit Sub
         End If
-        cFile.LoadTextFile(RemainingFilename, def, False)
+        cFile.LoadTextFile(SourceFilename, SourceText, False)
         For i = 1 To NumFiles
-            Copy = Replace(def, "@@@", Format$(i, "00"))
+            Copy = Replace(SourceText, "@@@", Format$(i, "00"))
             Copy = Replace(Copy, "@@-1", Format$(i - 1, "00"))
             Copy = Replace(Copy, "@@+1", Format$(i + 1, "00"))
-            cFile.WriteTextFile(Replace(RemainingFilename, "@@@", Format$(i, "00")), Copy, False)
+            cFile.WriteTextFile(Replace(SourceFilename, "@@@", Format$(i, "00")), Copy, False)
         Next
 
 
@@ -121,7 +121,7 @@ Partial Friend Class frmMain
             Dim i As Short
 
             Dim vItem As LibSpacejockControls.CustomControls.clsRow
-            Dim BufferText As String = ""
+            Dim WebFilename As String = ""
             Dim Filepath As String = ""
             Dim RunList As String = ""
             Dim TotalProgress As Long = 0
@@ -192,11 +192,11 @@ Partial Friend Class frmMain
 
                 Filepath = Path.Combine(TemplatePath, vItem.Tag)
 
-                BufferText = cGen.BuildWebFilename(cFile.FileOnly(Filepath))
+                WebFilename = cGen.BuildWebFilename(cFile.FileOnly(Filepath))
 
                 'add to Autositemap
-                If cFile.ExtOnly(BufferText).ToLower = "html" Or cFile.ExtOnly(BufferText).ToLower = "htm" Then
-                    AutoSitemap.AppendLine(cFile.AddForwardSlashIfMissing(WebSiteUrl) & cFile.FileOnly(BufferText))
+                If cFile.ExtOnly(WebFilename).ToLower = "html" Or cFile.ExtOnly(WebFilename).ToLower = "htm" Then
+                    AutoSitemap.AppendLine(cFile.AddForwardSlashIfMissing(WebSiteUrl) & cFile.FileOnly(WebFilename))
                 End If
 
                 If SelectedOnly = False Or vItem.Selected = True Then

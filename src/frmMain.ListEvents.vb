@@ -12,46 +12,46 @@ Partial Friend Class frmMain
 #Region "extended menu"
     Private Sub RemoveKeywordFromSelectedTemplatesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveKeywordFromSelectedTemplatesToolStripMenuItem.Click
         'remove keyword
-        Dim cnt As Integer = 0
-        Dim clr As clsRow
-        Dim fc As String = ""
+        Dim Count As Integer = 0
+        Dim Row As clsRow
+        Dim FileContent As String = ""
         Dim TemplatePath As String = cPaths.GetTemplatePath
-        Dim fn As String
-        Dim ContentPart As String
-        Dim tc As clsCollection(Of String) = New clsCollection(Of String)
-        Dim ndx As Integer = 0
+        Dim TemplateFilename As String
+        Dim strKeywords As String
+        Dim colKeywords As clsCollection(Of String) = New clsCollection(Of String)
+        Dim PositionVarStart As Integer = 0
         'get keyword from user
-        Dim keyword As String = InputBox("Enter the keyword you want to delete:", "Delete Keyword", "KW").Trim
+        Dim strKeywordToRemove As String = InputBox("Enter the keyword you want to delete:", "Delete Keyword", "KW").Trim
         ' An empty or all-blank entry, or pressing Cancel, leaves every file untouched.
-        If keyword.Length = 0 Then Exit Sub
+        If strKeywordToRemove.Length = 0 Then Exit Sub
         tspProgress.Maximum = ListFiles.SelectedItems.Count
         'step through all selected templates
-        For Each clr In ListFiles.SelectedItems
-            cnt = cnt + 1
-            tspProgress.Value = cnt
-            fn = System.IO.Path.Combine(TemplatePath, clr.Tag)
-            tsbStatus.Text = "Removing keywords from " & cFile.FileOnly(fn)
-            cFile.LoadTextFile(fn, fc, False)
-            ContentPart = ExtractVariableFromTemplateContent(fc, "pagekeywords")
+        For Each Row In ListFiles.SelectedItems
+            Count = Count + 1
+            tspProgress.Value = Count
+            TemplateFilename = System.IO.Path.Combine(TemplatePath, Row.Tag)
+            tsbStatus.Text = "Removing keywords from " & cFile.FileOnly(TemplateFilename)
+            cFile.LoadTextFile(TemplateFilename, FileContent, False)
+            strKeywords = ExtractVariableFromTemplateContent(FileContent, "pagekeywords")
             'remove all keywords
-            ndx = fc.IndexOf(MakeVarDec("pagekeywords"), StringComparison.OrdinalIgnoreCase)
+            PositionVarStart = FileContent.IndexOf(MakeVarDec("pagekeywords"), StringComparison.OrdinalIgnoreCase)
             ' Templates without the declaration are skipped, as when adding keywords.
-            If ndx < 0 Then Continue For
-            fc = cHtml.StripBetweenTagsF(fc, MakeVarDec("pagekeywords"), "]")
+            If PositionVarStart < 0 Then Continue For
+            FileContent = cHtml.StripBetweenTagsF(FileContent, MakeVarDec("pagekeywords"), "]")
             'add existing keywords to collection
-            tc = New clsCollection(Of String)
-            For Each kw As String In ContentPart.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
+            colKeywords = New clsCollection(Of String)
+            For Each kw As String In strKeywords.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
                 ' Matching against the keyword ignores case, and repeated entries are kept once,
                 ' so "a,KW,b,a" with keyword "kw" leaves a and b.
-                If Not tc.Contains(kw) AndAlso kw.ToLower <> keyword.ToLower Then
-                    tc.Add(kw, kw, Nothing, Nothing)
+                If Not colKeywords.Contains(kw) AndAlso kw.ToLower <> strKeywordToRemove.ToLower Then
+                    colKeywords.Add(kw, kw, Nothing, Nothing)
                 End If
             Next
-            ContentPart = cText.CollectionToCommaDelimitedString(tc)
+            strKeywords = cText.CollectionToCommaDelimitedString(colKeywords)
             'insert new keywords without the selected one
-            fc = fc.Substring(0, ndx) & MakeVarDec("pagekeywords", ContentPart) & vbLf & vbLf & fc.Substring(ndx)
+            FileContent = FileContent.Substring(0, PositionVarStart) & MakeVarDec("pagekeywords", strKeywords) & vbLf & vbLf & FileContent.Substring(PositionVarStart)
             ' The whole template file is rewritten for each selected item.
-            cFile.WriteAsciiForced(fn, fc)
+            cFile.WriteAsciiForced(TemplateFilename, FileContent)
         Next
         ShowDesc()
 

@@ -132,7 +132,6 @@ Partial Friend Class frmMain
 	
     Private Sub cmdUploadAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUploadAll.Click
 		Dim ToUpload As LibSpacejock.clsCollection(Of String)
-		Dim ThisFile As String
 		
         If ListFiles.Items.Count = 0 Then Exit Sub
         ' More than 40 items needs confirmation. These names are queued without checking that the
@@ -143,9 +142,7 @@ Partial Friend Class frmMain
 
 		ToUpload = New LibSpacejock.clsCollection(Of String)
         For Each CurrentItem As LibSpacejockControls.CustomControls.clsRow In ListFiles.Items
-            
-			ThisFile = cGen.BuildWebFilename(CurrentItem.Text)
-            ToUpload.Add(ThisFile)
+            ToUpload.Add(cGen.BuildWebFilename(CurrentItem.Text))
         Next CurrentItem
 		DoUpload(ToUpload, "", True)
     End Sub
@@ -193,7 +190,7 @@ Partial Friend Class frmMain
 
         Dim ThisItem As String
         Dim Splash As New LibSpacejockWin.frmSplash(My.Resources.yGen2Splash)
-        Dim Ok As Boolean
+        Dim AutoRun As Boolean
         Dim StartFiles As New Collection
         ' datapath must exist before the log file and settings file are placed in it.
         datapath = cSpecialFolders.LocalAppFolderNoVersion()
@@ -266,7 +263,7 @@ Partial Friend Class frmMain
                 ' This form is /AUTO project [/GEN name ...], and it is case-sensitive. A first
                 ' argument other than /AUTO loads nothing.
                 If My.Application.CommandLineArgs(0) = "/AUTO" Then
-                    Ok = True
+                    AutoRun = True
                     ProjectFile = Replace(My.Application.CommandLineArgs(1), """", "")
                     If cFile.FileExists(ProjectFile) = False Then
                         Splash.Hide()
@@ -346,9 +343,9 @@ Partial Friend Class frmMain
         System.Windows.Forms.Application.DoEvents()
 
         Try
-            ' Ok is set only in /AUTO mode. If files were named, the run generates with True,
+            ' AutoRun is set only in /AUTO mode. If files were named, the run generates with True,
             ' otherwise with False, and then exits.
-            If Ok Then
+            If AutoRun Then
                 Me.Show()
                 System.Windows.Forms.Application.DoEvents()
                 If StartFiles.Count > 0 Then
@@ -376,7 +373,7 @@ Partial Friend Class frmMain
         Dim Filter As String
         Dim Tags As String
         Dim TotalTags As Collection
-        Dim v As String
+        Dim TemplatePath As String
         Dim i As Integer
         Dim Files As LibSpacejock.clsCollection(Of String)
         Dim TagLine As String
@@ -386,7 +383,6 @@ Partial Friend Class frmMain
         Dim ThisFile As String
         Dim Ok As Boolean
         Dim NewItem As ToolStripItem
-        Dim CurrentItem As String
 
         Try
             ' This is held True while the list and fields are rebuilt. It is reset at the end,
@@ -405,18 +401,17 @@ Partial Friend Class frmMain
             txtPageTitle.Text = ""
             txtExt.Text = ""
 
-            v = cPaths.GetTemplatePath()
+            TemplatePath = cPaths.GetTemplatePath()
             Files = New LibSpacejock.clsCollection(Of String)
 
-            cFile.FillFilesRecursed(v, "*.template;*.html;*.htm;*.asp;*.php", Files)
+            cFile.FillFilesRecursed(TemplatePath, "*.template;*.html;*.htm;*.asp;*.php", Files)
 
 
             ListFiles.ClearRows(False)
-            For Each CurrentItem In Files
-                ThisFile = CurrentItem
+            For Each ThisFile In Files
                 Ok = True
                 ThisName = cFile.FileWithoutExt(ThisFile)
-                TagLine = ExtractTagsFromTemplateFile(System.IO.Path.Combine(v, ThisFile))
+                TagLine = ExtractTagsFromTemplateFile(System.IO.Path.Combine(TemplatePath, ThisFile))
 
                 ' Tags are not trimmed, so "a, b" gives " b" as a separate entry from "b". A file
                 ' with no tags yields one empty string, which is added to the filter list.

@@ -12,7 +12,7 @@ Partial Friend Class frmMain
         Try
             Dim strDest As String
             Dim strTemplate As String = ""
-            Dim TemplateFilename As String = ""
+            Dim strText As String = ""
             Dim strCurrent As String = ""
             Dim CurrentModDate As Date
             Dim blnBreaks As Boolean
@@ -33,11 +33,11 @@ Partial Friend Class frmMain
             ' Each line of the list file is: output include name, template file, current-version
             ' file, breaks flag. Output goes to the include folder, and the other paths are
             ' relative to the project.
-            cFile.LoadTextFile(IO.Path.Combine(cPaths.ProjectPath(), cProject.sGet("IniListFilename", "IniFiles.txt")), TemplateFilename, False)
+            cFile.LoadTextFile(IO.Path.Combine(cPaths.ProjectPath(), cProject.sGet("IniListFilename", "IniFiles.txt")), strText, False)
             ' CRs are stripped and the text is split on LF, so CRLF and LF files both work. A
             ' trailing blank line gives an entry with fewer than four fields, which is skipped.
-            TemplateFilename = Replace(TemplateFilename, vbCr, "")
-            strEntries = Split(TemplateFilename, vbLf)
+            strText = Replace(strText, vbCr, "")
+            strEntries = Split(strText, vbLf)
 
             tspProgress.Maximum = strEntries.Length
 
@@ -98,40 +98,40 @@ Partial Friend Class frmMain
                                     If UBound(strInfo) > 0 Then
                                         MinorVer = strInfo(1)
                                     Else
-                                        MinorVer = CStr(0)
+                                        MinorVer = "0"
                                     End If
                                     If UBound(strInfo) > 1 Then
                                         RevisionVer = strInfo(2)
                                     Else
-                                        RevisionVer = CStr(0)
+                                        RevisionVer = "0"
                                     End If
                                     If UBound(strInfo) > 2 Then
                                         BuildVer = strInfo(3)
                                     Else
-                                        BuildVer = CStr(0)
+                                        BuildVer = "0"
                                     End If
 
                                     'replace day, month, year
-                                    TemplateFilename = strTemplate
+                                    strText = strTemplate
                                     ' Tokens are matched case-insensitively because of
                                     ' CompareMethod.Text. All date parts come from the current
                                     ' file's modification time, not the time of generation.
-                                    TemplateFilename = Replace(TemplateFilename, "$DATE", Format(CurrentModDate, "MMM dd, yyyy"), , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$FILE", Trim(strAppVersion), , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$DAY", Format(CurrentModDate, "dd"), , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$MONTH", Format(CurrentModDate, "MM"), , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$YEAR", Format(CurrentModDate, "yyyy"), , , CompareMethod.Text)
+                                    strText = Replace(strText, "$DATE", Format(CurrentModDate, "MMM dd, yyyy"), , , CompareMethod.Text)
+                                    strText = Replace(strText, "$FILE", Trim(strAppVersion), , , CompareMethod.Text)
+                                    strText = Replace(strText, "$DAY", Format(CurrentModDate, "dd"), , , CompareMethod.Text)
+                                    strText = Replace(strText, "$MONTH", Format(CurrentModDate, "MM"), , , CompareMethod.Text)
+                                    strText = Replace(strText, "$YEAR", Format(CurrentModDate, "yyyy"), , , CompareMethod.Text)
 
-                                    TemplateFilename = Replace(TemplateFilename, "$APPMAJOR", MajorVer, , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$APPMINOR", MinorVer, , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$APPREVISION", RevisionVer, , , CompareMethod.Text)
-                                    TemplateFilename = Replace(TemplateFilename, "$APPBUILD", BuildVer, , , CompareMethod.Text)
+                                    strText = Replace(strText, "$APPMAJOR", MajorVer, , , CompareMethod.Text)
+                                    strText = Replace(strText, "$APPMINOR", MinorVer, , , CompareMethod.Text)
+                                    strText = Replace(strText, "$APPREVISION", RevisionVer, , , CompareMethod.Text)
+                                    strText = Replace(strText, "$APPBUILD", BuildVer, , , CompareMethod.Text)
 
                                     'replace link
                                     If strURL <> "" Then
                                         ' With no URL line, any $URL token stays in the output as
                                         ' literal text.
-                                        TemplateFilename = Replace(TemplateFilename, "$URL", Trim(strURL), , , CompareMethod.Text)
+                                        strText = Replace(strText, "$URL", Trim(strURL), , , CompareMethod.Text)
                                     End If
                                     'replace comments
                                     cFile.LoadTextFile(Replace(strCurrentFilename, "current.txt", "details.txt", , , CompareMethod.Text), strCurrent, False)
@@ -139,18 +139,18 @@ Partial Friend Class frmMain
                                     ' file with current.txt swapped for details.txt. strCurrent is
                                     ' reused for it, so the version text must already be used up
                                     ' by this point.
-                                    TemplateFilename = Replace(TemplateFilename, "$DETAILS", Trim(strCurrent), , , CompareMethod.Text)
+                                    strText = Replace(strText, "$DETAILS", Trim(strCurrent), , , CompareMethod.Text)
 
                                     'Do we need doing breaks?
                                     If blnBreaks Then
                                         ' Breaks are applied after every substitution, so CRLF
                                         ' pairs inside the details text also become <BR>. Lone LF
                                         ' characters are left alone.
-                                        TemplateFilename = Replace(TemplateFilename, vbCrLf, "<BR>")
+                                        strText = Replace(strText, vbCrLf, "<BR>")
                                     End If
 
                                     'Save the text
-                                    cFile.WriteTextFile(strDest, TemplateFilename, False)
+                                    cFile.WriteTextFile(strDest, strText, False)
                                     tsbStatus.Text = "Wrote " & cFile.FileOnly(strDest)
                                     cDelay.RegularDoEvents()
                                 End If
@@ -233,20 +233,20 @@ Partial Friend Class frmMain
         Dim o As New clsFileSel
         Dim strLastExt As String
         Dim strLastFilename As String = "New.template"
-        Dim strResult2 As String
+        Dim strNewFilename As String
 
         ' The focused template is the one copied; with none there is nothing to copy.
         If ListFiles.FocusedItem Is Nothing Then Exit Sub
         strLastFilename = ListFiles.FocusedItem.Tag
 
-        strResult2 = o.GetOutputFilename("Enter the new template filename", IO.Path.Combine(cPaths.ProjectPath(), "Templates"), strLastFilename, "*.template", "yGen Template (*.template)|*.template|PHP file (*.php)|*.php|ASP file (*.asp)|*.asp|HTML file (*.html)|*.html|HTM file (*.htm)|*.htm", True)
-        If strResult2 = "" Then Exit Sub
-        cFile.CopyFile(IO.Path.Combine(IO.Path.Combine(cPaths.ProjectPath(), "Templates"), ListFiles.FocusedItem.Tag), strResult2)
+        strNewFilename = o.GetOutputFilename("Enter the new template filename", IO.Path.Combine(cPaths.ProjectPath(), "Templates"), strLastFilename, "*.template", "yGen Template (*.template)|*.template|PHP file (*.php)|*.php|ASP file (*.asp)|*.asp|HTML file (*.html)|*.html|HTM file (*.htm)|*.htm", True)
+        If strNewFilename = "" Then Exit Sub
+        cFile.CopyFile(IO.Path.Combine(IO.Path.Combine(cPaths.ProjectPath(), "Templates"), ListFiles.FocusedItem.Tag), strNewFilename)
 
         ' The copy inherits the compiled extension of the focused template. It is stored under
         ' "Ext_" plus the new name without extension, so About.template gives Ext_About.
         strLastExt = cGen.CompiledExtension(ListFiles.FocusedItem.Text)
-        cProject.sSet("Ext_" & cFile.FileWithoutExt(cFile.FileOnly(strResult2)), strLastExt)
+        cProject.sSet("Ext_" & cFile.FileWithoutExt(cFile.FileOnly(strNewFilename)), strLastExt)
 
         DisplayProject()
     End Sub
@@ -304,8 +304,8 @@ Partial Friend Class frmMain
     End Sub
 
     Public Sub mnuNewTemplate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNewTemplate.Click
-        ' Any error jumps to L0 and ends the handler silently.
-        On Error GoTo L0
+        ' Any error jumps to Done and ends the handler silently.
+        On Error GoTo Done
 
         Dim strFilename As String
         Dim o As New clsFileSel
@@ -317,7 +317,7 @@ Partial Friend Class frmMain
         cFile.WriteTextFile(strFilename, "", False)
         DisplayProject()
 
-L0:
+Done:
     End Sub
 
     Public Sub mnuOpenProject_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpenProject.Click

@@ -13,11 +13,11 @@ Partial Friend Class frmMain
     Dim sSource As String
     Dim iStart As Integer
     Dim iEnd As Integer
-    Dim [cDate] As Date
+    Dim dParsed As Date
     Dim sTemplatePath As String
     Dim bFinished As Boolean
     Dim i As Short
-    Dim cTemp2 As clsNewsItem
+    Dim cMovedItem As clsNewsItem
     Dim sOuterNewsTemplate() As String
     Dim sInnerNewsTemplate() As String
     Dim sThisNewsTemplate() As String
@@ -28,8 +28,8 @@ Partial Friend Class frmMain
     Dim iCountLimit() As Integer
     Dim sTags() As String
     Dim sSourceDir As String
-    Dim iNumNews As Short
-    Dim sTemp1 As String
+    Dim iFilter As Short
+    Dim sFilterTag As String
 
     sTemplatePath = cPaths.GetTemplatePath()
     Dim cNewsTemplateFiles As New clsCollection(Of String)
@@ -56,7 +56,7 @@ Partial Friend Class frmMain
 
     cCol.SortSimpleCollection_DeletesKeys(cNewsTemplateFiles)
 
-    Dim cNewsList1 As New Collection
+    Dim cNewsList As New Collection
     Dim Overview_All As String = ""
     Dim Overview_Page As String = ""
     Dim DateOnly As String = ""
@@ -130,8 +130,8 @@ Partial Friend Class frmMain
                   cNews.strDate = Replace(cNews.strDate, Microsoft.VisualBasic.Left(cDateSubs.FullEnglishMonthNames(j), 4) + " ", cDateSubs.FullEnglishMonthNames(j) + " ")
                 Next
 
-                If Date.TryParse(cNews.strDate, [cDate]) Then
-                  cNews.dDate = [cDate]
+                If Date.TryParse(cNews.strDate, dParsed) Then
+                  cNews.dDate = dParsed
                 End If
               End If
             Catch ex As InvalidCastException
@@ -153,7 +153,7 @@ Partial Friend Class frmMain
         End If
 
 
-        cNewsList1.Add(cNews)
+        cNewsList.Add(cNews)
 
 
         iStart = InStr(Overview_Page, "<!-- tags -->")
@@ -173,25 +173,25 @@ Partial Friend Class frmMain
     '*** now I have to sort the news list in the collection by date
     ' bubble sort
     d = 1
-    j = cNewsList1.Count
+    j = cNewsList.Count
     Do
       bFinished = True
       For i = d To j - 1
-        If cNewsList1(i).dDate > cNewsList1(i + 1).dDate Then
+        If cNewsList(i).dDate > cNewsList(i + 1).dDate Then
           bFinished = False
-          cTemp2 = cNewsList1(i)
-          cNewsList1.Remove(i)
-          cNewsList1.Add(cTemp2, , , i)
+          cMovedItem = cNewsList(i)
+          cNewsList.Remove(i)
+          cNewsList.Add(cMovedItem, , , i)
         End If
       Next i
       d += 1
 
       For i = j To d Step -1
-        If cNewsList1(i).dDate < cNewsList1(i - 1).dDate Then
+        If cNewsList(i).dDate < cNewsList(i - 1).dDate Then
           bFinished = False
-          cTemp2 = cNewsList1(i)
-          cNewsList1.Remove(i)
-          cNewsList1.Add(cTemp2, , i - 1)
+          cMovedItem = cNewsList(i)
+          cNewsList.Remove(i)
+          cNewsList.Add(cMovedItem, , i - 1)
         End If
       Next i
       j -= 1
@@ -247,34 +247,34 @@ Partial Friend Class frmMain
         If iCountLimit(d) = -1 Then
           j = 0
         Else
-          j = cNewsList1.Count - iCountLimit(d)
+          j = cNewsList.Count - iCountLimit(d)
         End If
 
         ' Reading from the end lists stories newest first in the output.
-        For i = cNewsList1.Count To 1 Step -1
+        For i = cNewsList.Count To 1 Step -1
 
           If i <= j Then
             Exit For
           End If
 
-          cNews = cNewsList1(i)
+          cNews = cNewsList(i)
 
           Dim bOK As Boolean = True
           If sTags(d) <> "" Then
             bOK = False
-            For iNumNews = 0 To UBound(sThisFilter)
+            For iFilter = 0 To UBound(sThisFilter)
               '*** I guess we could optimize by caching the trimmed versions, but let's not for now. Gotta keep something running
-              sTemp1 = Trim(sThisFilter(iNumNews))
-              If sTemp1 <> "" Then
+              sFilterTag = Trim(sThisFilter(iFilter))
+              If sFilterTag <> "" Then
                 ' A filter tag matches as a case-insensitive substring of the story's tag text,
                 ' and any single match is enough. A blank entry, for example from "a,,b", is
                 ' ignored.
-                If InStr(1, cNewsList1(i).strTags, sTemp1, CompareMethod.Text) > 0 Then
+                If InStr(1, cNewsList(i).strTags, sFilterTag, CompareMethod.Text) > 0 Then
                   bOK = True
                   Exit For
                 End If
               End If
-            Next iNumNews
+            Next iFilter
             If Not bOK Then
               ' A story that fails the tag filter moves the cutoff down by one, so the limit
               ' counts only matching stories, not every story looked at.
@@ -325,7 +325,7 @@ Partial Friend Class frmMain
     ShowDesc()
   End Sub
 
-  Private Sub lblStatus_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbStatus.Click
+  Private Sub tsbStatus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbStatus.Click
     CheckForUpdate(False, False)
 
   End Sub

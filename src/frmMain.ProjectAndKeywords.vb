@@ -122,15 +122,13 @@ Partial Friend Class frmMain
 	End Sub
 	Private Function UseProxy() As Boolean
         cLog.AddAction("FIXME: Stub function 'UseProxy'")
-        Dim UseProxy_Renamed As Boolean
-        UseProxy_Renamed = False
-        UseProxy = UseProxy_Renamed
+        Return False
     End Function
 
 
 	Private Sub EnableControls()
         ' Any control that fails is skipped and the loop carries on.
-        On Error GoTo L0
+        On Error GoTo SkipControl
 
         Dim ctrl As Object
         'To speed up updates when enabling many controls
@@ -159,7 +157,7 @@ Partial Friend Class frmMain
         System.Windows.Forms.Application.DoEvents()
         Me.Timer1.Enabled = True
         Exit Sub
-L0:
+SkipControl:
         Resume Next
     End Sub
 
@@ -288,7 +286,6 @@ L0:
         Dim FileContent As String
         Dim Pos1 As Integer
         Dim Pos2 As Integer
-        Dim iLenIQPP As Integer
         Dim IncludeName As String
         Dim sTargetIncName As String
         Dim sTemplate As String
@@ -303,8 +300,7 @@ L0:
         If Pos1 = 0 Then Exit Sub
         ' 17 is the length of "[include=content_". For "[include=content_home.inc]" at position 1,
         ' Pos1 becomes 18, Pos2 is 22 and IncludeName is "home".
-        iLenIQPP = 17
-        Pos1 += iLenIQPP
+        Pos1 += 17
         Pos2 = InStr(Pos1, FileContent, ".inc]", CompareMethod.Text)
         If Pos2 = 0 Then Exit Sub
         IncludeName = Mid(FileContent, Pos1, Pos2 - Pos1)

@@ -22,11 +22,9 @@ Partial Class frmMain
         Dim FTPS As Boolean
         Dim RemotePath As String
         Dim BaseURL As String
-        Dim FullRemotePath As String
         Dim nFilesToUpload As Integer
         Dim FluentFtp As LibSpacejock.clsFTPFluent
         Dim UploadList As System.Collections.ObjectModel.Collection(Of System.IO.FileInfo)
-        Dim oFile As System.IO.FileInfo
         ' Returns before any UI change, so there is nothing to restore.
         If colFiles.Count = 0 Then Exit Sub
         tsbFTPProgress.Visible = True
@@ -60,12 +58,6 @@ Partial Class frmMain
         End If
 
         ' Checked after the migration so that a password recovered from an older setting counts.
-        If Username = "" Or Password = "" Or RemotePath = "" Or BaseURL = "" Then
-            MsgBox("Please specify your FTP configuration on the settings form")
-            Exit Sub
-        End If
-
-
         If Username = "" Or Password = "" Or RemotePath = "" Or BaseURL = "" Then
             MsgBox("Please specify your FTP configuration on the settings form")
             Exit Sub
@@ -116,13 +108,11 @@ Partial Class frmMain
             tsbStatus.Text = "Connected to server"
             Application.DoEvents()
 
-            FullRemotePath = RemotePath
-
 
             ' On failure nothing is uploaded, but the connection is still closed below.
-            If FluentFtp.SetFTPDirectory(FullRemotePath) = False Then
+            If FluentFtp.SetFTPDirectory(RemotePath) = False Then
                 cLog.AddAction("Unable to set remote path")
-                tsbStatus.Text = "Could not set path to " & FullRemotePath
+                tsbStatus.Text = "Could not set path to " & RemotePath
                 Application.DoEvents()
             Else
                 tsbStatus.Text = "Starting file upload"
@@ -131,13 +121,12 @@ Partial Class frmMain
                 UploadList = New Collections.ObjectModel.Collection(Of System.IO.FileInfo)
 
                 For Each FileName As String In colFiles
-                    oFile = My.Computer.FileSystem.GetFileInfo(FileName)
-                    UploadList.Add(oFile)
+                    UploadList.Add(My.Computer.FileSystem.GetFileInfo(FileName))
                 Next
 
                 ' Every file goes into the same remote folder, so local subfolders are not
                 ' reproduced there. This is why the preview URLs use only the file name.
-                FluentFtp.UploadFiles(UploadList, FullRemotePath)
+                FluentFtp.UploadFiles(UploadList, RemotePath)
 
                 If (UploadError = False And StopUploading = False) Then
                     cLog.AddAction("All uploads complete")
@@ -178,7 +167,7 @@ HideProgress:
 
     End Sub
 
-    Private Sub SplitContainer1_Panel2_Paint(sender As Object, e As PaintEventArgs) Handles SplitContainer1.Paint
+    Private Sub SplitContainer1_Paint(sender As Object, e As PaintEventArgs) Handles SplitContainer1.Paint
 
     End Sub
 
@@ -197,8 +186,7 @@ HideProgress:
 
     Private Sub QuickstartGuideToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles QuickstartGuideToolStripMenuItem.Click
         Dim oWww As New LibSpacejock.clsWww
-        Dim strURL As String = "http://www.lorbeto.com/yGen2_Quickstart.html"
-        oWww.WebSiteVisit(strURL)
+        oWww.WebSiteVisit("http://www.lorbeto.com/yGen2_Quickstart.html")
     End Sub
 
     Private Sub EditGlobalVariablesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditGlobalVariablesToolStripMenuItem.Click
@@ -235,7 +223,7 @@ HideProgress:
         Dim sb As New System.Text.StringBuilder
         Dim colWebFileNames As New Collection
         Dim x As Integer
-        Dim strTemplateContent As String = ""
+        Dim strPageContent As String = ""
         Dim strTemplatePath As String = cPaths.GetTemplatePath
         Dim nFilecount As Integer = ListFiles.Items.Count
         Dim strWebFilename As String = ""
@@ -265,20 +253,20 @@ HideProgress:
         Next
 
         'check links in each webpage
-        strTemplateContent = ""
+        strPageContent = ""
         Dim colLinks As New clsCollection(Of String)
         ' This set is never cleared between pages, so a link is listed only under the first page
         ' that contains it, which is what the report heading promises.
-        Dim colUniqueLinksInThisFile As New clsCollection(Of String)
+        Dim colUniqueLinks As New clsCollection(Of String)
 
         For Each BaseFilename As String In colWebFileNames
             tsbStatus.Text = "Checking " & BaseFilename
 
-            cFile.LoadTextFile(BaseFilename, strTemplateContent, False)
+            cFile.LoadTextFile(BaseFilename, strPageContent, False)
 
             'extract all the links from the file
             colLinks.Clear()
-            cXML.ExtractAllBetween(strTemplateContent, "<a href=", "/a>", colLinks, True)
+            cXML.ExtractAllBetween(strPageContent, "<a href=", "/a>", colLinks, True)
 
 
             'remove all but the http links
@@ -290,7 +278,7 @@ HideProgress:
                     colLinks.Remove(colLinks(i))
                 ElseIf colLinks(i).Contains("lorbeto.com") Then
                     colLinks.Remove(colLinks(i))
-                ElseIf colUniqueLinksInThisFile.Contains(colLinks(i)) Then
+                ElseIf colUniqueLinks.Contains(colLinks(i)) Then
                     colLinks.Remove(colLinks(i))
                 End If
             Next
@@ -303,7 +291,7 @@ HideProgress:
                     ' The extracted text is wrapped in the same start and end markers it was cut
                     ' from, so it renders as a link again.
                     sb.AppendLine("<a href=" & strLink & "/a><br>")
-                    If Not colUniqueLinksInThisFile.Contains(strLink) Then colUniqueLinksInThisFile.Add(strLink, "", Nothing, Nothing)
+                    If Not colUniqueLinks.Contains(strLink) Then colUniqueLinks.Add(strLink, "", Nothing, Nothing)
                 Next
 
                 sb.AppendLine("<hr>")
@@ -541,7 +529,7 @@ HideProgress:
 
     End Sub
 
-    Private Sub Label9_Click(sender As Object, e As EventArgs) Handles Label10.Click
+    Private Sub Label10_Click(sender As Object, e As EventArgs) Handles Label10.Click
 
     End Sub
 
@@ -647,18 +635,18 @@ HideProgress:
     Private Sub AddKeywordsToSelectedTemplatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddKeywordsToSelectedTemplatesToolStripMenuItem.Click
         Dim x As Integer
         Dim TemplateFilename As String
-        Dim colTags As clsCollection(Of String)
-        Dim strTagsToAdd As String
-        Dim strPositionVarStart As Integer
+        Dim colKeywords As clsCollection(Of String)
+        Dim strKeywordsToAdd As String
+        Dim PositionVarStart As Integer
         Dim strKeywordsString As String
 
         'use simple input box
-        strTagsToAdd = InputBox("These keywords will be added To all selected templates, As Long As there's a [var pagekeywords=] line", "Tags (e.g. tag1,tag2,etc", "")
-        If strTagsToAdd = "" Then Exit Sub
+        strKeywordsToAdd = InputBox("These keywords will be added To all selected templates, As Long As there's a [var pagekeywords=] line", "Tags (e.g. tag1,tag2,etc", "")
+        If strKeywordsToAdd = "" Then Exit Sub
 
         Dim TemplateContent As String = ""
         Dim strTemplatePath As String = cPaths.GetTemplatePath
-        colTags = New clsCollection(Of String)
+        colKeywords = New clsCollection(Of String)
 
         x = 0
         BusyMouse()
@@ -679,29 +667,29 @@ HideProgress:
 
             ' Read before the declaration is stripped on the next lines.
             strKeywordsString = ExtractVariableFromTemplateContent(TemplateContent, "pagekeywords")
-            strPositionVarStart = TemplateContent.IndexOf("[var pagekeywords=", StringComparison.OrdinalIgnoreCase)
+            PositionVarStart = TemplateContent.IndexOf("[var pagekeywords=", StringComparison.OrdinalIgnoreCase)
             ' Templates without the declaration are skipped silently, but the progress bar still
             ' counts them.
-            If strPositionVarStart < 0 Then Continue For
+            If PositionVarStart < 0 Then Continue For
             TemplateContent = cHtml.StripBetweenTagsF(TemplateContent, "[var pagekeywords=", "]")
 
             ' With no existing keywords, the input is used as typed, without removing repeats or
             ' empty entries.
             If strKeywordsString = "" Then
-                strKeywordsString = strTagsToAdd
+                strKeywordsString = strKeywordsToAdd
             Else
-                colTags.Clear()
+                colKeywords.Clear()
                 ' The collection is cleared for each template so that keywords from one file don't
                 ' carry into the next. Existing keywords come first, then new ones not already
                 ' present.
-                colTags = AddTags(strKeywordsString, colTags)
-                colTags = AddTags(strTagsToAdd, colTags)
+                colKeywords = AddTags(strKeywordsString, colKeywords)
+                colKeywords = AddTags(strKeywordsToAdd, colKeywords)
 
-                strKeywordsString = cText.CollectionToCommaDelimitedString(colTags)
+                strKeywordsString = cText.CollectionToCommaDelimitedString(colKeywords)
             End If
 
             'reconstruct the var
-            TemplateContent = TemplateContent.Substring(0, strPositionVarStart) & MakeVarDec("pagekeywords", strKeywordsString) & vbCrLf & vbCrLf & TemplateContent.Substring(strPositionVarStart)
+            TemplateContent = TemplateContent.Substring(0, PositionVarStart) & MakeVarDec("pagekeywords", strKeywordsString) & vbCrLf & vbCrLf & TemplateContent.Substring(PositionVarStart)
             ' Collapses the extra blank line that the inserted declaration can leave.
             TemplateContent = Replace(TemplateContent, vbCrLf & vbCrLf & vbCrLf, vbCrLf & vbCrLf)
 
