@@ -18,13 +18,11 @@ Public Class frmAddMulti
 
         Dim sContent As String
         Dim bOK As Boolean
-        Dim iStart As Integer
         Dim sNewFile As String = ""
         Dim i As Integer
-        iStart = Val(txtFirstNum.Text)
         ' Val reads only a leading number, so blank or non-numeric input gives 0. If Last is below
         ' First, nothing is written.
-        For i = iStart To Val(txtLast.Text)
+        For i = Val(txtFirstNum.Text) To Val(txtLast.Text)
             ' Every asterisk in the path takes the number: "New_File_*" with i = 3 gives
             ' New_File_3.template.
             sNewFile = Replace(sFile, "*", i)

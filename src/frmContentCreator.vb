@@ -34,14 +34,14 @@ Friend Class frmContentCreator
 	End Sub
 	
 	Private Sub SetLatestNewsNumber()
-		Dim sPath As String
+		Dim sIncludePath As String
 		Dim oFiles As Collections.ObjectModel.ReadOnlyCollection(Of String)
 		Dim oSFiles As LibSpacejock.clsCollection(Of String)
 		'rebuild the latest article number
-		sPath = cPaths.GetIncludePath
+		sIncludePath = cPaths.GetIncludePath
 		' 0000 in the include name becomes a wildcard, so this finds every numbered copy already
 		' saved in the include folder.
-		oFiles = My.Computer.FileSystem.GetFiles(sPath, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, Replace(txtSourceInclude.Text, "0000", "*"))
+		oFiles = My.Computer.FileSystem.GetFiles(sIncludePath, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, Replace(txtSourceInclude.Text, "0000", "*"))
 		oSFiles = cCol.CollectionToSJCollection(oFiles)
 
 		cCol.SortSimpleCollectionReverse_DeletesKeys(oSFiles)
@@ -69,11 +69,9 @@ Friend Class frmContentCreator
 	End Sub
 	
 	Private Sub cmdGen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGen.Click
-		Dim _CurrentCCNumber As Integer
-		_CurrentCCNumber = CurrentCCNumber
 		' The current set is saved before generating, so the settings used here are already in the
 		' project file.
-		Savelist(_CurrentCCNumber)
+		Savelist(CurrentCCNumber)
 		
 		'add tags
 		Dim sTags() As String
@@ -91,15 +89,15 @@ Friend Class frmContentCreator
 		
 		Dim sExt As String
 		Dim sSource As String
-		Dim sPath As String
+		Dim sTemplatePath As String
 		Dim sIncludePath As String
 		
 		sSource = ""
 		
-		sPath = cPaths.GetTemplatePath
+		sTemplatePath = cPaths.GetTemplatePath
 		sIncludePath = cPaths.GetIncludePath
 		
-		cFile.LoadTextFile(IO.Path.Combine(sPath, txtSourceTemplate.Text), sSource, False)
+		cFile.LoadTextFile(IO.Path.Combine(sTemplatePath, txtSourceTemplate.Text), sSource, False)
 		
 		sExt = cProject.sGet("Ext_" & cFile.FileWithoutExt(txtSourceTemplate.Text), cProject.sGet("Extension", ".html"))
 		
@@ -110,7 +108,7 @@ Friend Class frmContentCreator
 		sSource = ReplaceVars(sSource)
 		' Example: prefix news with number 7 writes news0007.template. CInt throws if txtNumber is
 		' not numeric.
-		cFile.WriteTextFile(IO.Path.Combine(sPath, txtPrefix.Text & Format(CInt(txtNumber.Text), "0000") & ".template"), sSource, False)
+		cFile.WriteTextFile(IO.Path.Combine(sTemplatePath, txtPrefix.Text & Format(CInt(txtNumber.Text), "0000") & ".template"), sSource, False)
 		
 		'set the extension in the project file so we don't use it elsewhere
 		cProject.sSet("Ext_" & txtPrefix.Text & Format(CInt(txtNumber.Text), "0000"), sExt)
@@ -128,7 +126,7 @@ Friend Class frmContentCreator
 		
 		cFile.WriteTextFile(IO.Path.Combine(sIncludePath, Replace(txtSourceInclude2.Text, "0000", Format(CInt(txtNumber.Text), "0000"))), sSource, False)
 		
-		MsgBox(IO.Path.Combine(sPath, txtPrefix.Text & Format(CInt(txtNumber.Text), "0000") & ".template") & " generated")
+		MsgBox(IO.Path.Combine(sTemplatePath, txtPrefix.Text & Format(CInt(txtNumber.Text), "0000") & ".template") & " generated")
 		
 		'clear form
 		txtTitle.Text = ""

@@ -8,9 +8,9 @@ Public Class frmGlobalVar
         For Each l As String In Lines
             If l.StartsWith("[") Then
                 ' Only the first "=" becomes a comma: "[var a=b=c]" gives "a,b=c".
-                If InStr(l, "=") > 0 Then l = Replace(l, "=", ",", 1, 1, 0)
+                If InStr(l, "=") > 0 Then l = Replace(l, "=", ",", 1, 1, CompareMethod.Binary)
                 ' Text compare, so "[VAR " is removed too.
-                l = Replace(l, "[var ", "", , , 1)
+                l = Replace(l, "[var ", "", , , CompareMethod.Text)
                 If l.EndsWith("]") Then l = Strings.Left(l, l.Length - 1)
             End If
             s.AppendLine(l)
@@ -19,7 +19,7 @@ Public Class frmGlobalVar
 
     End Sub
 
-    Private Sub frmVar_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmGlobalVar_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Mono measures the form's font smaller than the designer's 8 x 20 and shrinks the form to
         ' three quarters of its height, squashing its buttons; its scaling is undone. (Mono has
         ' overwritten AutoScaleDimensions with its own by now.)

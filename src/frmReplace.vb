@@ -71,37 +71,32 @@ Friend Class frmReplace
 	End Sub
 	
 	Private Sub frmReplace_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		Dim Cancel As Boolean = eventArgs.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-		' Only a user close saves the path. Cancel is passed back unchanged.
-		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
+		' Only a user close saves the path.
+		If eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
 			SaveFormSettings()
 		End If
-		eventArgs.Cancel = Cancel
 	End Sub
 
     Private Const Modulename As String = "frmReplace"
 
     Public Sub Go(ByVal WithReplace As Boolean)
-        Dim src As String
         Dim search As String
         Dim replaceWith As String
-        Dim filein As String
-        Dim fileout As String
+        Dim fileText As String
+        Dim filePath As String
         Dim pOld As Integer
         Dim pNew As Integer
         Dim found As Integer
-        Dim wcounter As Integer
-        Dim lenpp As Integer
-        Dim f As Boolean
+        Dim wildStart As Integer
+        Dim rightPos As Integer
+        Dim fileMatched As Boolean
         Dim SearchL As String
         Dim SearchR As String
         Dim ReplaceL As String
         Dim ReplaceR As String
-        Dim fileL As String
-        Dim fileR As String
-        Dim Fx As String
-        Dim l As Integer
+        Dim matchText As String
+        Dim replacementText As String
+        Dim wildText As String
         Dim files As New clsCollection(Of String)
         Dim fileCount As Integer
 
@@ -109,7 +104,7 @@ Friend Class frmReplace
 
         ReplacedIn.Clear()
 
-        filein = ""
+        fileText = ""
         SearchL = ""
         SearchR = ""
         ReplaceL = ""
@@ -131,10 +126,10 @@ Friend Class frmReplace
 
             If files.Count = 0 Then Exit While
 
-            f = False
+            fileMatched = False
             'Start walking through directory
-            fileout = (System.IO.Path.Combine(txtSourcePath.Text, files.Item(1)))
-            cFile.LoadTextFile(fileout, filein, False)
+            filePath = (System.IO.Path.Combine(txtSourcePath.Text, files.Item(1)))
+            cFile.LoadTextFile(filePath, fileText, False)
 
             ' Every pass checks the same two strings, so a bad wildcard stops on the first file,
             ' before anything is written.
@@ -150,8 +145,7 @@ Friend Class frmReplace
                     ' Example: "a*b" gives pOld 2, SearchL "a" and SearchR "b".
                     SearchL = Strings.Left(search, pOld - 1)
                     SearchR = Mid(search, pOld + 1)
-                    l = InStr(pOld + 1, search, "*")
-                    If l > 0 Then
+                    If InStr(pOld + 1, search, "*") > 0 Then
                         NormalMouse()
                         MsgBox("You can only specify one wildcard per search/replace string")
                         Exit Sub
@@ -170,52 +164,50 @@ Friend Class frmReplace
                 ElseIf pNew > 0 Then
                     ReplaceL = Strings.Left(replaceWith, pNew - 1)
                     ReplaceR = Mid(replaceWith, pNew + 1)
-                    l = InStr(pNew + 1, replaceWith, "*")
-                    If l > 0 Then
+                    If InStr(pNew + 1, replaceWith, "*") > 0 Then
                         NormalMouse()
                         MsgBox("You can only specify one wildcard per search/replace string")
                         Exit Sub
                     End If
                 End If
 
-                found = InStr(1, filein, SearchL, CompareMethod.Text)
+                found = InStr(1, fileText, SearchL, CompareMethod.Text)
                 Do While found > 0
-                    wcounter = found + Len(SearchL)
-                    ' Searching from wcounter + 1 makes the wildcard match at least one character.
-                    lenpp = InStr(wcounter + 1, filein, SearchR, CompareMethod.Text)
-                    l = Len(SearchR)
-                    If lenpp <= 0 Then Exit Do
-                    ' Example: in "xa123by", found 2 gives wcounter 3 and lenpp 6, so Fx is "123".
-                    ' With "b*a" as the replacement, fileR becomes "b123a".
-                    Fx = Mid(filein, wcounter, lenpp - wcounter)
-                    fileL = SearchL & Fx & SearchR
-                    fileR = ReplaceL & Fx & ReplaceR
+                    wildStart = found + Len(SearchL)
+                    ' Searching from wildStart + 1 makes the wildcard match at least one character.
+                    rightPos = InStr(wildStart + 1, fileText, SearchR, CompareMethod.Text)
+                    If rightPos <= 0 Then Exit Do
+                    ' Example: in "xa123by", found 2 gives wildStart 3 and rightPos 6, so wildText is "123".
+                    ' With "b*a" as the replacement, replacementText becomes "b123a".
+                    wildText = Mid(fileText, wildStart, rightPos - wildStart)
+                    matchText = SearchL & wildText & SearchR
+                    replacementText = ReplaceL & wildText & ReplaceR
                     ' A replacement without a wildcard replaces the whole match.
-                    If pNew = 0 Then fileR = replaceWith
+                    If pNew = 0 Then replacementText = replaceWith
 
                     ' This replaces every copy of that exact expansion in the file, ignoring case.
-                    If WithReplace Then filein = Replace(filein, fileL, fileR, 1, -1, CompareMethod.Text)
+                    If WithReplace Then fileText = Replace(fileText, matchText, replacementText, 1, -1, CompareMethod.Text)
                     ' This is set on test runs too, so the file is still counted and listed.
-                    f = True
+                    fileMatched = True
                     'Let it find multiple occurrences, after the text now standing at found
-                    found = InStr(found + Len(If(WithReplace, fileR, fileL)), filein, SearchL, CompareMethod.Text)
+                    found = InStr(found + Len(If(WithReplace, replacementText, matchText)), fileText, SearchL, CompareMethod.Text)
                 Loop
             Else
-                found = InStr(1, filein, search, CompareMethod.Text)
+                found = InStr(1, fileText, search, CompareMethod.Text)
                 If found > 0 And search <> "" Then
                     ' On a test run this edit stays in memory and is dropped, because only a
                     ' replace run writes the file.
-                    filein = Replace(filein, search, replaceWith, 1, -1, CompareMethod.Text)
-                    f = True
+                    fileText = Replace(fileText, search, replaceWith, 1, -1, CompareMethod.Text)
+                    fileMatched = True
                 End If
             End If
 
-            If f Then
+            If fileMatched Then
                 If WithReplace Then
-                    cFile.WriteTextFile(fileout, filein, False)
+                    cFile.WriteTextFile(filePath, fileText, False)
                 End If
                 fileCount += 1
-                ReplacedIn.Add(cFile.FileOnly(fileout))
+                ReplacedIn.Add(cFile.FileOnly(filePath))
             End If
 
             ' Remove it from the list

@@ -62,24 +62,18 @@ Friend Class frmSettings
 	End Sub
 	
 	''' <summary>
-	''' Cancel is written back unchanged, so the close still goes ahead; only a user close of the shown
-	''' dialog marks it as cancelled.
+	''' Only a user close of the shown dialog marks it as cancelled.
 	''' </summary>
 	Private Sub frmSettings_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		Dim Cancel As Boolean = eventArgs.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-		
 		' Mono reports the end of ShowDialog after Me.Hide as UserClosing too; only a close of the
 		' still visible dialog is the user's. Mono re-enables the windows the dialog disabled only
 		' when a DialogResult is set.
-		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Me.Visible Then
+		If eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing AndAlso Me.Visible Then
 			Cancelled = True
 			Me.Hide
 			System.Windows.Forms.Application.DoEvents
 		End If
 		If Me.DialogResult = System.Windows.Forms.DialogResult.None Then Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-		
-		eventArgs.Cancel = Cancel
 	End Sub
 	
 	Private Sub FormToProject()

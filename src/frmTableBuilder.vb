@@ -23,7 +23,6 @@ Friend Class frmTableBuilder
     End Sub
     Private Sub BuildTableString()
         Dim TopTable As String
-        Dim EndTable As String
 
         Dim intRow As Integer
         Dim intCol As Integer
@@ -39,8 +38,7 @@ Friend Class frmTableBuilder
             Next
             TableString = TableString + "</div>" + vbNewLine
         Next
-        EndTable = "</div>" + vbNewLine
-        TableString = TopTable + TableString + EndTable
+        TableString = TopTable + TableString + "</div>" + vbNewLine
         TableString = TableString + vbNewLine + vbNewLine
         TableString = TableString + "You must add this to your website CSS file, then deleted it from here:" + vbNewLine + My.Resources.TableCss
 

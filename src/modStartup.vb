@@ -12,8 +12,7 @@ Public Module modStartup
 
         ' A separate Try lets the window still open if the rendering setup fails.
         Try
-            Dim f As New frmMain
-            Application.Run(f)
+            Application.Run(New frmMain)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

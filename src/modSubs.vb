@@ -21,7 +21,7 @@ Module modSubs
         If strContent.Contains(MakeInclude("Content_Common")) Then Return strContent
         ' The trailing line feed gives the last include line an end for the IndexOf below.
         strContent = strContent & vbLf
-        Const strVarName As String = "[var Content_File=@@@***@@@]"
+        Const strVarTemplate As String = "[var Content_File=@@@***@@@]"
         ' The last include line, matched case-insensitively, becomes a variable, e.g.
         ' "[include=Menu.inc]" turns into "[var Content_File=Menu]".
         Dim i As Integer = strContent.LastIndexOf("[include=", StringComparison.OrdinalIgnoreCase)
@@ -30,9 +30,9 @@ Module modSubs
         Dim j As Integer = strContent.IndexOf(vbLf, i)
         If j <= 0 Then Return strContent
         Dim strOldVar As String = strContent.Substring(i, j - i)
-        Dim strTmp = Replace(strOldVar, "[include=", "", , , CompareMethod.Text)
-        strTmp = Replace(strTmp, ".inc]", "", , , CompareMethod.Text)
-        Dim strNewVar = Replace(strVarName, "@@@***@@@", strTmp, , , CompareMethod.Text)
+        Dim strIncName = Replace(strOldVar, "[include=", "", , , CompareMethod.Text)
+        strIncName = Replace(strIncName, ".inc]", "", , , CompareMethod.Text)
+        Dim strNewVar = Replace(strVarTemplate, "@@@***@@@", strIncName, , , CompareMethod.Text)
         strContent = Replace(strContent, strOldVar, strNewVar, , , CompareMethod.Binary)
         strContent = strContent & vbLf & vbLf & MakeInclude("Content_Common")
 
