@@ -50,8 +50,8 @@ Public Class clsGen
 		'<a href="product/product.htm" title="Product description second line">Product description<BR>second line</a>
 		Try
 			Dim LinkTitle As String = ""
-			Dim strTemp As String = ""
-			cFile.LoadTextFile(Filename, strTemp, False)
+			Dim Content As String = ""
+			cFile.LoadTextFile(Filename, Content, False)
 			Dim I As Integer = 0
 			Dim P1 As Integer = 0
 			Dim P3 As Integer = 0
@@ -60,22 +60,22 @@ Public Class clsGen
 			Do
 				' The next search starts after the closing "</a>" of the previous link. A link
 				' without ">" or "</a>" ends processing.
-				I = Instr(P3 + 1, strTemp, "<a href", CompareMethod.Text)
+				I = Instr(P3 + 1, Content, "<a href", CompareMethod.Text)
 				If I > 0 Then
-					P1 = Instr(I + 1, strTemp, ">", CompareMethod.Text)
+					P1 = Instr(I + 1, Content, ">", CompareMethod.Text)
 					If P1 > 0 Then
-						P3 = Instr(P1 + 1, strTemp, "</a>", CompareMethod.Text)
-						Pt = Instr(I, strTemp, " title=", CompareMethod.Text)  'if this link has a title, don't add one
+						P3 = Instr(P1 + 1, Content, "</a>", CompareMethod.Text)
+						Pt = Instr(I, Content, " title=", CompareMethod.Text)  'if this link has a title, don't add one
 						If Pt > 0 And Pt < P1 Then
 							'do nothing
 						Else
 							If P3 > 0 Then
-								LinkTitle = Mid(strTemp, P1 + 1, P3 - P1 - 1)
+								LinkTitle = Mid(Content, P1 + 1, P3 - P1 - 1)
 								' Links that wrap an image are left alone.
 								If Instr(1, LinkTitle, "<img", CompareMethod.Text) = 0 Then
 									LinkTitle = Replace(LinkTitle, "<BR>", " ", 1, -1, CompareMethod.Text)
 									LinkTitle = cText.RemoveNonAlphaNumericF(LinkTitle, True)
-									strTemp = Left(strTemp, P1 - 1) & " title='" & Trim(LinkTitle) & "'" & Mid(strTemp, P1)
+									Content = Left(Content, P1 - 1) & " title='" & Trim(LinkTitle) & "'" & Mid(Content, P1)
 									Changes = True
 								End If
 							End If
@@ -84,7 +84,7 @@ Public Class clsGen
 				End If
 			Loop Until I = 0 Or P1 = 0 Or P3 = 0
 			' The file is rewritten only when something was added.
-			If Changes Then cFile.WriteTextFile(Filename, strTemp, False)
+			If Changes Then cFile.WriteTextFile(Filename, Content, False)
 		Catch ex As Exception
 			cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
 		End Try
@@ -96,23 +96,23 @@ Public Class clsGen
 		'<img alt='5b-mad2-hg000641_11.JPG' src=5b-mad2-hg000641_11.JPG border=0 width="77" height="70" usemap="#hg_hover_9">
 		Try
 
-			Dim strTemp As String = ""
-			cFile.LoadTextFile(Filename, strTemp, False)
+			Dim Content As String = ""
+			cFile.LoadTextFile(Filename, Content, False)
 			Dim P1, P2, P3, P4 As Integer
 			Dim Tag As String
 			Dim imgFilename As String
 			Dim Changes As Boolean
 			Do
-				P1 = Instr(P1 + 1, strTemp, "<img", CompareMethod.Text)
+				P1 = Instr(P1 + 1, Content, "<img", CompareMethod.Text)
 				If P1 > 0 Then
-					P3 = Instr(P1 + 1, strTemp, ">", CompareMethod.Text)
+					P3 = Instr(P1 + 1, Content, ">", CompareMethod.Text)
 					' An alt counts only if it appears before this tag's ">".
-					P2 = Instr(P1, strTemp, " alt=", CompareMethod.Text)
+					P2 = Instr(P1, Content, " alt=", CompareMethod.Text)
 					If P3 = 0 Or ((P2 > 0 And P2 < P3)) Then
 						'do nothin'
 					Else
 						If P3 > 0 Then
-							Tag = Mid(strTemp, P1, P3 - P1)
+							Tag = Mid(Content, P1, P3 - P1)
 							P4 = Instr(1, Tag, "src", CompareMethod.Text)
 							' The search starts 6 characters past "src" to skip over "src=" and an
 							' opening quote. For "<img src=pic.jpg border=0" this cuts the text at
@@ -132,15 +132,15 @@ Public Class clsGen
 							If imgFilename <> "" Then
 								' The alt text is inserted just before ">", or before the "/" of
 								' "/>", and Mid from P3 keeps them.
-								If Mid(strTemp, P3 - 1, 1) = "/" Then P3 = P3 - 1
-								strTemp = Left(strTemp, P3 - 1) & " alt='" & imgFilename & "'" & Mid(strTemp, P3)
+								If Mid(Content, P3 - 1, 1) = "/" Then P3 = P3 - 1
+								Content = Left(Content, P3 - 1) & " alt='" & imgFilename & "'" & Mid(Content, P3)
 								Changes = True
 							End If
 						End If
 					End If
 				End If
 			Loop Until P1 = 0 Or P3 = 0
-			If Changes Then cFile.WriteTextFile(Filename, strTemp, False)
+			If Changes Then cFile.WriteTextFile(Filename, Content, False)
 		Catch ex As Exception
 			cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
 		End Try
@@ -150,7 +150,7 @@ Public Class clsGen
 		Dim p1, p2, p3 As Integer
 		Dim VarDecl As String
 		Dim v As clsVar
-		Dim Rnd As New Random()
+		Dim Rng As New Random()
 		p1 = 1
 		p2 = 1
 		Do While (p1 > 0)
@@ -180,8 +180,7 @@ Public Class clsGen
 								' Random.Next excludes its upper bound, so "Random(1, 6)" yields 1
 								' to 6 inclusive. If parsing fails, the variable is still added
 								' with its default value.
-								NewValue = CStr(Rnd.Next(v1, v2 + 1))
-								v.Value = NewValue
+								v.Value = CStr(Rng.Next(v1, v2 + 1))
 							Catch ex As Exception
 								cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod())
 							End Try
@@ -227,19 +226,19 @@ Public Class clsGen
 			TemplateData = Replace(TemplateData, "$PAGEURL", cFile.FileOnly(WebpageFilename))
 			TemplateData = Replace(TemplateData, "$FULLURL", cFile.AddForwardSlashIfMissing(WebSiteUrl) & cFile.FileOnly(WebpageFilename))
 			TemplateData = Replace(TemplateData, "$PAGETITLE", WebPageTitle)
-			Dim strTemp As String
-			strTemp = Replace(WebPageTitle, " ", "%2B")
-			strTemp = Replace(strTemp, "=", "%3D")
-			strTemp = Replace(strTemp, "&", "%26")
-			TemplateData = Replace(TemplateData, "$ENCODEDTITLE", strTemp)
-			strTemp = cFile.AddForwardSlashIfMissing(WebSiteUrl) & cFile.FileOnly(WebpageFilename)
-			strTemp = Replace(strTemp, " ", "%20")
-			strTemp = Replace(strTemp, ":", "%3A")
-			strTemp = Replace(strTemp, "/", "%2F")
-			strTemp = Replace(strTemp, "=", "%3D")
-			strTemp = Replace(strTemp, "+", "%2B")
-			strTemp = Replace(strTemp, "&", "%26")
-			TemplateData = Replace(TemplateData, "$ENCODEDURL", strTemp)
+			Dim strEncoded As String
+			strEncoded = Replace(WebPageTitle, " ", "%2B")
+			strEncoded = Replace(strEncoded, "=", "%3D")
+			strEncoded = Replace(strEncoded, "&", "%26")
+			TemplateData = Replace(TemplateData, "$ENCODEDTITLE", strEncoded)
+			strEncoded = cFile.AddForwardSlashIfMissing(WebSiteUrl) & cFile.FileOnly(WebpageFilename)
+			strEncoded = Replace(strEncoded, " ", "%20")
+			strEncoded = Replace(strEncoded, ":", "%3A")
+			strEncoded = Replace(strEncoded, "/", "%2F")
+			strEncoded = Replace(strEncoded, "=", "%3D")
+			strEncoded = Replace(strEncoded, "+", "%2B")
+			strEncoded = Replace(strEncoded, "&", "%26")
+			TemplateData = Replace(TemplateData, "$ENCODEDURL", strEncoded)
 		End If
 		Return TemplateData
 	End Function
@@ -254,13 +253,13 @@ Public Class clsGen
 			' p1 is 1-based, so as a 0-based index it is the character after "<". Only the first
 			' <name> is replaced. "news<lang>.inc" with lang "en" becomes "newsen.inc", and an
 			' unknown name becomes "".
-			Dim strTemp As String = IncludeFilename.Substring(p1, p2 - (p1 + 1))
-			If cVars.Contains(strTemp) Then
+			Dim strVarName As String = IncludeFilename.Substring(p1, p2 - (p1 + 1))
+			If cVars.Contains(strVarName) Then
 				Dim v As clsVar
-				v = CType(cVars.Item(strTemp), clsVar)
-				ReplaceIncludeFilenameVars = Replace(IncludeFilename, "<" & strTemp & ">", v.Value)
+				v = CType(cVars.Item(strVarName), clsVar)
+				ReplaceIncludeFilenameVars = Replace(IncludeFilename, "<" & strVarName & ">", v.Value)
 			Else
-				ReplaceIncludeFilenameVars = Replace(IncludeFilename, "<" & strTemp & ">", "")
+				ReplaceIncludeFilenameVars = Replace(IncludeFilename, "<" & strVarName & ">", "")
 			End If
 		End If
 	End Function
@@ -288,21 +287,21 @@ Public Class clsGen
 				' restarts from the top. "[include=" does not match "[includeif", so the
 				' replacements are not found again.
 				Dim p As Integer = Instr(InputFileContent, "[includeif", CompareMethod.Text)
-				Dim varname, varname2, inc, inc2 As String
+				Dim varname, SecondInc, Decl, FirstInc As String
 				varname = ""
-				varname2 = ""
-				inc = ""
-				inc2 = ""
+				SecondInc = ""
+				Decl = ""
+				FirstInc = ""
 				Do Until p = 0
-					inc = Mid(InputFileContent, p, Instr(p, InputFileContent, "]", CompareMethod.Text) - p + 1)
-					ExtractIncludeIf(inc, varname, inc2, varname2)
+					Decl = Mid(InputFileContent, p, Instr(p, InputFileContent, "]", CompareMethod.Text) - p + 1)
+					ExtractIncludeIf(Decl, varname, FirstInc, SecondInc)
 					If cVars.Contains(varname) Then
-						InputFileContent = Replace(InputFileContent, inc, "[include=" & inc2 & "]", 1, -1, CompareMethod.Text)
+						InputFileContent = Replace(InputFileContent, Decl, "[include=" & FirstInc & "]", 1, -1, CompareMethod.Text)
 					Else
-						If varname2 <> "" Then
-							InputFileContent = Replace(InputFileContent, inc, "[include=" & varname2 & "]", 1, -1, CompareMethod.Text)
+						If SecondInc <> "" Then
+							InputFileContent = Replace(InputFileContent, Decl, "[include=" & SecondInc & "]", 1, -1, CompareMethod.Text)
 						Else
-							InputFileContent = Replace(InputFileContent, inc, "", 1, -1, CompareMethod.Text)
+							InputFileContent = Replace(InputFileContent, Decl, "", 1, -1, CompareMethod.Text)
 						End If
 					End If
 					If InputFileContent = Nothing Then InputFileContent = ""
@@ -319,22 +318,22 @@ Public Class clsGen
 			Try
 
 				Dim p As Integer = Instr(InputFileContent, "[includenot", CompareMethod.Text)
-				Dim varname, varname2, inc, inc2 As String
+				Dim varname, SecondInc, Decl, FirstInc As String
 				varname = ""
-				varname2 = ""
-				inc = ""
-				inc2 = ""
+				SecondInc = ""
+				Decl = ""
+				FirstInc = ""
 				Do Until p = 0
-					inc = Mid(InputFileContent, p, Instr(p, InputFileContent, "]", CompareMethod.Text) - p + 1)
-					ExtractIncludeIf(inc, varname, inc2, varname2)
+					Decl = Mid(InputFileContent, p, Instr(p, InputFileContent, "]", CompareMethod.Text) - p + 1)
+					ExtractIncludeIf(Decl, varname, FirstInc, SecondInc)
 					If cVars.Contains(varname) Then
-						If varname2 <> "" Then
-							InputFileContent = Replace(InputFileContent, inc, "[include=" & varname2 & "]", 1, -1, CompareMethod.Text)
+						If SecondInc <> "" Then
+							InputFileContent = Replace(InputFileContent, Decl, "[include=" & SecondInc & "]", 1, -1, CompareMethod.Text)
 						Else
-							InputFileContent = Replace(InputFileContent, inc, "", 1, -1, CompareMethod.Text)
+							InputFileContent = Replace(InputFileContent, Decl, "", 1, -1, CompareMethod.Text)
 						End If
 					Else
-						InputFileContent = Replace(InputFileContent, inc, "[include=" & inc2 & "]", 1, -1, CompareMethod.Text)
+						InputFileContent = Replace(InputFileContent, Decl, "[include=" & FirstInc & "]", 1, -1, CompareMethod.Text)
 					End If
 					If InputFileContent = Nothing Then InputFileContent = ""
 					p = Instr(InputFileContent, "[includenot", CompareMethod.Text)
@@ -430,22 +429,22 @@ Public Class clsGen
 				' Variables declared in the page take precedence over project globals. Names found
 				' in neither are left in the text.
 				If cVars.Contains(Varname) Then
-					Dim val As String = CStr(cVars(Varname).value)
+					Dim VarValue As String = CStr(cVars(Varname).value)
 					' Only the first {name} inside a value is resolved, and only one level deep.
-					If val.Contains("{") And val.Contains("}") Then
+					If VarValue.Contains("{") And VarValue.Contains("}") Then
 						Dim vvar As String
 						Dim p3, p4 As Integer
-						p3 = Instr(val, "{", CompareMethod.Text)
-						p4 = Instr(val, "}", CompareMethod.Text)
+						p3 = Instr(VarValue, "{", CompareMethod.Text)
+						p4 = Instr(VarValue, "}", CompareMethod.Text)
 						If p3 < p4 Then
-							vvar = Mid(val, p3 + 1, p4 - p3 - 1)
+							vvar = Mid(VarValue, p3 + 1, p4 - p3 - 1)
 							If cVars.Contains(vvar) Then
-								val = val.Replace("{" & vvar & "}", CStr(cVars(vvar).value))
+								VarValue = VarValue.Replace("{" & vvar & "}", CStr(cVars(vvar).value))
 							End If
 						End If
 					End If
 
-					strText = Replace(strText, VarUse, val)
+					strText = Replace(strText, VarUse, VarValue)
 					' The search resumes at the same spot, so brackets inside the inserted value
 					' are scanned as well.
 					p1 = Instr(p1, strText, OpenBracket, CompareMethod.Text)
@@ -546,24 +545,23 @@ Public Class clsGen
 	End Sub
 	'===========================================================================
 	Public Sub LoadGlobals()
-		Dim strTemp As String = GlobalFileContent()
-		StringToGlobals(strTemp)
+		StringToGlobals(GlobalFileContent())
 	End Sub
 	'---------------------------------------------------------------------------
-	Public Sub StringToGlobals(strTemp As String)
+	Public Sub StringToGlobals(GlobalsText As String)
 		colGlobals.Clear()
 		Dim v As clsVar
 		' Lines end in LF, with or without a CR before it. Lines without a comma are skipped.
-		Dim GlobalLines() As String = strTemp.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+		Dim GlobalLines() As String = GlobalsText.Split({vbCrLf, vbLf}, StringSplitOptions.None)
 		For Each Line As String In GlobalLines
 			If Line.Trim <> "" And (Line.Contains(",")) Then
 				' The line is split at the first comma only, so values may contain commas. A later
 				' duplicate name replaces an earlier one.
-				Dim nmvl() As String = Split(Line, ",", 2)
+				Dim NameAndValue() As String = Split(Line, ",", 2)
 				v = New clsVar
-				v.Name = nmvl(0).Trim
+				v.Name = NameAndValue(0).Trim
 				Try
-					v.Value = nmvl(1).Trim
+					v.Value = NameAndValue(1).Trim
 				Catch ex As Exception
 					v.Value = ""
 				End Try
@@ -574,8 +572,7 @@ Public Class clsGen
 	End Sub
 	'===========================================================================
 	Public Sub SaveGlobals()
-		Dim strTemp As String = GlobalsToString()
-		cFile.WriteTextFile(GlobalsFilename, strTemp, False)
+		cFile.WriteTextFile(GlobalsFilename, GlobalsToString(), False)
 	End Sub
 	'---------------------------------------------------------------------------
 	Private Function GlobalFileContent() As String

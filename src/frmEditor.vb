@@ -164,14 +164,14 @@ Friend Class frmEditor
         Dim Match1 As Integer
         Dim Match As Integer
         Dim BadLink As Boolean
-        Dim blueFont As Font
+        Dim LinkFont As Font
 
         Try
             If InStr(1, TB.Text, "<a href", vbTextCompare) = 0 Then
                 Exit Sub
             End If
 
-            blueFont = New Font(TB.Font, FontStyle.Underline)
+            LinkFont = New Font(TB.Font, FontStyle.Underline)
 
             Loc = 0
             Do
@@ -195,7 +195,7 @@ Friend Class frmEditor
                             ' 2), which is "hi".
                             TB.Select(Match1, Match - Match1 - 1)
                             TB.SelectionColor = Color.Blue
-                            TB.SelectionFont = blueFont
+                            TB.SelectionFont = LinkFont
                         End If
                     Else
                         BadLink = True
@@ -238,7 +238,7 @@ Friend Class frmEditor
             End If
 
             Dim StartTag As String
-            Dim ENdTAG As String
+            Dim EndTag As String
             Dim StartLoc As Integer
             Dim EndLoc As Integer
             Dim StartPos As Integer
@@ -248,7 +248,7 @@ Friend Class frmEditor
 
             StartLoc = 0
             StartTag = "<font"
-            ENdTAG = "</font>"
+            EndTag = "</font>"
 
             Do
                 StartLoc = InStr(StartLoc + 1, TB.Text, StartTag, vbTextCompare)
@@ -258,7 +258,7 @@ Friend Class frmEditor
                     ' after the tag start ends the span, so nested font tags close at the inner
                     ' "</font>".
                     StartPos = InStr(StartLoc, TB.Text, ">")
-                    EndLoc = InStr(StartLoc + 1, TB.Text, ENdTAG, vbTextCompare)
+                    EndLoc = InStr(StartLoc + 1, TB.Text, EndTag, vbTextCompare)
 
                     If EndLoc > 0 Then
                         ' Each tag starts with no colour, so one without a color attribute shows
@@ -519,7 +519,7 @@ Friend Class frmEditor
 
     End Sub
 
-    Private Sub RichTextBox1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtMain.DragDrop
+    Private Sub txtMain_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtMain.DragDrop
         txtMain.SelectionLength = 0
 
         If e.Effect = DragDropEffects.Copy Then
@@ -551,7 +551,7 @@ Friend Class frmEditor
 
     End Sub
 
-    Private Sub RichTextBox1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtMain.DragEnter
+    Private Sub txtMain_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtMain.DragEnter
 
         ' Only file drops are accepted. DragDrop acts only on the Copy effect set here.
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -561,11 +561,11 @@ Friend Class frmEditor
         End If
     End Sub
 
-    Private Sub RichTextBox1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMain.TextChanged
+    Private Sub txtMain_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMain.TextChanged
         DisplayCurrentLine()
     End Sub
 
-    Private Sub RichTextBox1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMain.DoubleClick
+    Private Sub txtMain_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMain.DoubleClick
         Dim Pathstart As String
         Dim Loc As Integer
         Dim Loc2 As Integer
@@ -698,7 +698,7 @@ Friend Class frmEditor
         Me.lblSelLen.Text = "Selected Char: " & txtMain.SelectionLength
     End Sub
 
-    Private Sub RichTextBox1_SelectionChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMain.SelectionChanged
+    Private Sub txtMain_SelectionChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMain.SelectionChanged
         DisplayCurrentLine()
     End Sub
 
@@ -1021,7 +1021,7 @@ Friend Class frmEditor
     Private Sub DoFind()
         Dim strSearchFrom As String
         Dim OriginalStart, OriginalLen As Integer
-        Dim blnFound As Boolean
+        Dim RestoreSelection As Boolean
 
         strSearchFrom = txtMain.Text
         If strSearchFrom.Length = 0 Then
@@ -1039,17 +1039,17 @@ Friend Class frmEditor
 
             cFind.SetStartFrom(txtMain.SelectionStart)
 
-            Dim x As Integer
-            x = cFind.Find(False)
-            If x <> -1 Then
-                txtMain.SelectionStart = x
+            Dim MatchPos As Integer
+            MatchPos = cFind.Find(False)
+            If MatchPos <> NOT_FOUND Then
+                txtMain.SelectionStart = MatchPos
                 txtMain.SelectionLength = cFind.MatchValue.Length
             Else
                 ' With no more matches, the user may wrap, and DoFind calls itself from the top or
                 ' the end. Declining restores the original selection below.
                 If CurrentFind.Direction = SJFind.SearchDirection.SearchDown Then
                     If MsgBox("No more matches. Start at top?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                        blnFound = True
+                        RestoreSelection = True
                     Else
                         txtMain.SelectionLength = 0
                         txtMain.SelectionStart = 0
@@ -1057,7 +1057,7 @@ Friend Class frmEditor
                     End If
                 Else
                     If MsgBox("No more matches. Start at end?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                        blnFound = True
+                        RestoreSelection = True
                     Else
                         txtMain.SelectionLength = 0
                         txtMain.SelectionStart = txtMain.TextLength
@@ -1067,7 +1067,7 @@ Friend Class frmEditor
 
             End If
 
-            If blnFound Then
+            If RestoreSelection Then
                 txtMain.SelectionStart = OriginalStart
                 ' The old selection length is only restored if it still fits inside the text.
                 If txtMain.SelectionStart + OriginalLen <= txtMain.TextLength Then
@@ -1104,8 +1104,6 @@ Friend Class frmEditor
     End Sub
 
     Private Sub Find_DoReplace(ByVal Options As SJFind.FindOptions) Handles Find.ReplaceEvent
-        Dim IsMatched As Boolean
-
         'Options is the options after the search dialog has been accepted
         'CurrentFind is the options for the LAST completed search
         CurrentFind.CopyFrom(Options)
@@ -1118,7 +1116,7 @@ Friend Class frmEditor
 
         ElseIf Options.FindType = SJFind.FindType.ReplaceAll Then
 
-            IsMatched = DoReplaceAll(Find, cFind, txtMain, Options)
+            DoReplaceAll(Find, cFind, txtMain, Options)
 
         End If
 
@@ -1158,7 +1156,7 @@ Friend Class frmEditor
 
     Private Function ConvertHexToColour(ByVal Colourstring As String) As Color
 
-        Dim BitLen As Integer
+        Dim DigitsPerChannel As Integer
         Dim RedHex, GreenHex, BlueHex As String
         Dim RedInt, GreenInt, BlueInt As Integer
 
@@ -1166,12 +1164,12 @@ Friend Class frmEditor
             ' The string is split into three equal parts, one per channel. A 3-digit value has
             ' each digit doubled, as in HTML, so "F80" gives FF, 88, 00, i.e. RGB(255, 136, 0).
             ' "FF8000" gives RGB(255, 128, 0).
-            BitLen = Colourstring.Length \ 3
-            RedHex = Colourstring.Substring(0, BitLen)
-            GreenHex = Colourstring.Substring(BitLen, BitLen)
-            BlueHex = Colourstring.Substring(BitLen * 2, BitLen)
+            DigitsPerChannel = Colourstring.Length \ 3
+            RedHex = Colourstring.Substring(0, DigitsPerChannel)
+            GreenHex = Colourstring.Substring(DigitsPerChannel, DigitsPerChannel)
+            BlueHex = Colourstring.Substring(DigitsPerChannel * 2, DigitsPerChannel)
 
-            If BitLen = 1 Then
+            If DigitsPerChannel = 1 Then
                 RedHex = RedHex & RedHex
                 GreenHex = GreenHex & GreenHex
                 BlueHex = BlueHex & BlueHex
