@@ -1394,7 +1394,7 @@ Partial Class frmMain
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Location = New System.Drawing.Point(3, 41)
         Me.MinimumSize = New System.Drawing.Size(564, 573)
-        Me.Name = Me.Modulename
+        Me.Name = Modulename
         Me.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "yGen2 by Contoso Labs"

@@ -32,12 +32,12 @@ Partial Friend Class frmMain
             TemplateFilename = System.IO.Path.Combine(TemplatePath, Row.Tag)
             tsbStatus.Text = "Removing keywords from " & cFile.FileOnly(TemplateFilename)
             cFile.LoadTextFile(TemplateFilename, FileContent, False)
-            strKeywords = ExtractVariableFromTemplateContent(FileContent, "pagekeywords")
+            strKeywords = ExtractVariableFromTemplateContent(FileContent, PAGE_KEYWORDS)
             'remove all keywords
-            PositionVarStart = FileContent.IndexOf(MakeVarDec("pagekeywords"), StringComparison.OrdinalIgnoreCase)
+            PositionVarStart = FileContent.IndexOf(MakeVarDec(PAGE_KEYWORDS), StringComparison.OrdinalIgnoreCase)
             ' Templates without the declaration are skipped, as when adding keywords.
             If PositionVarStart < 0 Then Continue For
-            FileContent = cHtml.StripBetweenTagsF(FileContent, MakeVarDec("pagekeywords"), "]")
+            FileContent = cHtml.StripBetweenTagsF(FileContent, MakeVarDec(PAGE_KEYWORDS), "]")
             'add existing keywords to collection
             colKeywords = New clsCollection(Of String)
             For Each kw As String In strKeywords.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
@@ -49,7 +49,7 @@ Partial Friend Class frmMain
             Next
             strKeywords = cText.CollectionToCommaDelimitedString(colKeywords)
             'insert new keywords without the selected one
-            FileContent = FileContent.Substring(0, PositionVarStart) & MakeVarDec("pagekeywords", strKeywords) & vbLf & vbLf & FileContent.Substring(PositionVarStart)
+            FileContent = FileContent.Substring(0, PositionVarStart) & MakeVarDec(PAGE_KEYWORDS, strKeywords) & vbLf & vbLf & FileContent.Substring(PositionVarStart)
             ' The whole template file is rewritten for each selected item.
             cFile.WriteAsciiForced(TemplateFilename, FileContent)
         Next

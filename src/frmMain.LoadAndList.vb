@@ -33,16 +33,16 @@ Partial Friend Class frmMain
             ' extension, keywords and tags below go to every selected item.
             FilePath = System.IO.Path.Combine(cPaths.GetTemplatePath(),ListFiles.FocusedItem.Tag)
 			Html = cFile.ReadAsciiForcedF(FilePath)
-			PageDesc = ExtractVariableFromTemplateContent(Html, "pagedesc")
-			PageTitle = ExtractVariableFromTemplateContent(Html, "pagetitle")
+			PageDesc = ExtractVariableFromTemplateContent(Html, PAGE_DESC)
+			PageTitle = ExtractVariableFromTemplateContent(Html, PAGE_TITLE)
 			
 			NewDesc = txtDesc.Text
 			NewTitle = txtPageTitle.Text
 			
 			' This only matches when the file holds the declaration exactly as MakeVarDec builds
 			' it from the old value. A count of -1 replaces every copy.
-			Html = Replace(Html, modSubs.MakeVarDec("pagedesc", PageDesc), modSubs.MakeVarDec("pagedesc", NewDesc), 1, - 1, CompareMethod.Binary)
-			Html = Replace(Html, modSubs.MakeVarDec("pagetitle", PageTitle), modSubs.MakeVarDec("pagetitle", NewTitle), 1, - 1, CompareMethod.Binary)
+			Html = Replace(Html, modSubs.MakeVarDec(PAGE_DESC, PageDesc), modSubs.MakeVarDec(PAGE_DESC, NewDesc), 1, - 1, CompareMethod.Binary)
+			Html = Replace(Html, modSubs.MakeVarDec(PAGE_TITLE, PageTitle), modSubs.MakeVarDec(PAGE_TITLE, NewTitle), 1, - 1, CompareMethod.Binary)
 			cFile.WriteAsciiForced(FilePath, Html)
 			
 			' The boxes show entries split by "; ", but files store them comma-delimited, so "a;
@@ -58,15 +58,15 @@ Partial Friend Class frmMain
                 AnyChanges = False
                 FilePath = System.IO.Path.Combine(cPaths.GetTemplatePath(), CurrentItem.Tag)
 				Html = cFile.ReadAsciiForcedF(FilePath)
-				Kwds = ExtractVariableFromTemplateContent(Html, "pagekeywords")
+				Kwds = ExtractVariableFromTemplateContent(Html, PAGE_KEYWORDS)
 				Tags = ExtractTagsFromTemplateContent(Html)
 				' A file with no keyword declaration gets a new one at the top, followed by a
 				' blank line.
-				If Kwds.Length = 0 And InStr(Html, modSubs.MakeVarDec("pagekeywords"), CompareMethod.Text) = 0 Then
-                    Html = modSubs.MakeVarDec("pagekeywords", NewKwds) & vbLf & vbLf & Html
+				If Kwds.Length = 0 And InStr(Html, modSubs.MakeVarDec(PAGE_KEYWORDS), CompareMethod.Text) = 0 Then
+                    Html = modSubs.MakeVarDec(PAGE_KEYWORDS, NewKwds) & vbLf & vbLf & Html
                     AnyChanges = True
                 ElseIf Kwds <> NewKwds Then
-                    Html = Replace(Html, modSubs.MakeVarDec("pagekeywords", Kwds), modSubs.MakeVarDec("pagekeywords", NewKwds), 1, - 1, CompareMethod.Binary)
+                    Html = Replace(Html, modSubs.MakeVarDec(PAGE_KEYWORDS, Kwds), modSubs.MakeVarDec(PAGE_KEYWORDS, NewKwds), 1, - 1, CompareMethod.Binary)
                     AnyChanges = True
                 End If
                 ' This is an exact string comparison, so the same tags in a different order still

@@ -236,10 +236,10 @@ SkipControl:
 
             txtSuggested.Text = ""
 
-            txtDesc.Text = ExtractVariableFromTemplateContent(textFile, "pagedesc")
-            txtPageTitle.Text = ExtractVariableFromTemplateContent(textFile, "pagetitle")
+            txtDesc.Text = ExtractVariableFromTemplateContent(textFile, PAGE_DESC)
+            txtPageTitle.Text = ExtractVariableFromTemplateContent(textFile, PAGE_TITLE)
             ' Keywords are stored comma-separated and shown separated by "; ".
-            txtKeywords.Text = Replace(ExtractVariableFromTemplateContent(textFile, "pagekeywords"), ",", "; ")
+            txtKeywords.Text = Replace(ExtractVariableFromTemplateContent(textFile, PAGE_KEYWORDS), ",", "; ")
             txtTags.Text = Replace(ExtractTagsFromTemplateContent(textFile), ",", "; ")
             txtExt.Text = cProject.sGet("Ext_" & ListFiles.FocusedItem.Text, "")
 

@@ -350,12 +350,12 @@ HideProgress:
             cFile.LoadTextFile(strTemplateFilename, strTemplateContent, False)
             ' Runs only when neither pagetitle nor pagedesc is declared. A template with either
             ' one is left alone.
-            If strTemplateContent.Contains(MakeVarDec("pagetitle")) = False AndAlso strTemplateContent.Contains(MakeVarDec("pagedesc")) = False Then
+            If strTemplateContent.Contains(MakeVarDec(PAGE_TITLE)) = False AndAlso strTemplateContent.Contains(MakeVarDec(PAGE_DESC)) = False Then
 
                 '   add title
-                strPagetitle = MakeVarDec("pagetitle", strPagetitle)
-                strDesc = MakeVarDec("pagedesc", strDesc)
-                strPagekeywords = MakeVarDec("pagekeywords", strPagekeywords)
+                strPagetitle = MakeVarDec(PAGE_TITLE, strPagetitle)
+                strDesc = MakeVarDec(PAGE_DESC, strDesc)
+                strPagekeywords = MakeVarDec(PAGE_KEYWORDS, strPagekeywords)
 
 
                 'find first [include=header
@@ -666,7 +666,7 @@ HideProgress:
             cFile.LoadTextFile(TemplateFilename, TemplateContent, False)
 
             ' Read before the declaration is stripped on the next lines.
-            strKeywordsString = ExtractVariableFromTemplateContent(TemplateContent, "pagekeywords")
+            strKeywordsString = ExtractVariableFromTemplateContent(TemplateContent, PAGE_KEYWORDS)
             PositionVarStart = TemplateContent.IndexOf("[var pagekeywords=", StringComparison.OrdinalIgnoreCase)
             ' Templates without the declaration are skipped silently, but the progress bar still
             ' counts them.
@@ -689,7 +689,7 @@ HideProgress:
             End If
 
             'reconstruct the var
-            TemplateContent = TemplateContent.Substring(0, PositionVarStart) & MakeVarDec("pagekeywords", strKeywordsString) & vbCrLf & vbCrLf & TemplateContent.Substring(PositionVarStart)
+            TemplateContent = TemplateContent.Substring(0, PositionVarStart) & MakeVarDec(PAGE_KEYWORDS, strKeywordsString) & vbCrLf & vbCrLf & TemplateContent.Substring(PositionVarStart)
             ' Collapses the extra blank line that the inserted declaration can leave.
             TemplateContent = Replace(TemplateContent, vbCrLf & vbCrLf & vbCrLf, vbCrLf & vbCrLf)
 

@@ -54,8 +54,7 @@ Partial Friend Class frmMain
 
     Const Modulename As String = "frmMain"
     ''' <summary>
-    ''' Like every Boolean field in Visual Basic, these flags start as False, and nothing here sets
-    ''' them.
+    ''' Like every Boolean field in Visual Basic, these flags start as False.
     ''' </summary>
     Dim SuppressChange As Boolean
     Dim UploadError As Boolean
