@@ -161,8 +161,8 @@ Friend Class frmEditor
     Public Sub MarkLinks(ByVal TB As RichTextBoxUndo)
 
         Dim Loc As Integer
-        Dim Match1 As Integer
-        Dim Match As Integer
+        Dim TagEnd As Integer
+        Dim CloseTagPos As Integer
         Dim BadLink As Boolean
         Dim LinkFont As Font
 
@@ -175,25 +175,25 @@ Friend Class frmEditor
 
             Loc = 0
             Do
-                ' Each search resumes after the last "</a>". If a link had no "</a>", Match is 0,
+                ' Each search resumes after the last "</a>". If a link had no "</a>", CloseTagPos is 0,
                 ' so the search restarts at the top and finds a link before the last ">" seen.
                 ' That sets BadLink and ends the loop, as does a link with no ">" after it.
-                Loc = InStr(Match + 1, TB.Text, "<a href", vbTextCompare)
-                If Loc < Match1 Then
+                Loc = InStr(CloseTagPos + 1, TB.Text, "<a href", vbTextCompare)
+                If Loc < TagEnd Then
                     If Loc <> 0 Then
                         BadLink = True
                     End If
                     Loc = 0
                 End If
                 If Loc > 0 Then
-                    Match1 = InStr(Loc + 1, TB.Text, ">")
-                    If Match1 > 0 Then
-                        Match = InStr(Match1 + 1, TB.Text, "</a>", vbTextCompare)
-                        If Match > 0 Then
+                    TagEnd = InStr(Loc + 1, TB.Text, ">")
+                    If TagEnd > 0 Then
+                        CloseTagPos = InStr(TagEnd + 1, TB.Text, "</a>", vbTextCompare)
+                        If CloseTagPos > 0 Then
                             ' Only the link text between ">" and "</a>" is coloured. E.g. "<a
                             ' href='x'>hi</a>" has ">" at 12 and "</a>" at 15, giving Select(12,
                             ' 2), which is "hi".
-                            TB.Select(Match1, Match - Match1 - 1)
+                            TB.Select(TagEnd, CloseTagPos - TagEnd - 1)
                             TB.SelectionColor = Color.Blue
                             TB.SelectionFont = LinkFont
                         End If
@@ -397,20 +397,18 @@ Friend Class frmEditor
             Pick.DefaultPath = System.IO.Path.Combine(cPaths.ProjectPath(), "Includes")
             Pick.GetFilename()
             If Not Pick.Cancelled Then
-                Dim Pathsel As String
-                Dim IncString As String
+                Dim IncludeName As String
 
                 ' Files in the project's Includes folder are written as a bare name; files
                 ' elsewhere keep their full path.
                 If cText.StringsEqual(Pick.SelectedPath, System.IO.Path.Combine(cPaths.ProjectPath(), "Includes")) Then
-                    Pathsel = Pick.SelectedFilename
+                    IncludeName = Pick.SelectedFilename
                 Else
-                    Pathsel = System.IO.Path.Combine(Pick.SelectedPath, Pick.SelectedFilename)
+                    IncludeName = System.IO.Path.Combine(Pick.SelectedPath, Pick.SelectedFilename)
                 End If
-                IncString = "[include=" & Pathsel & "]"
 
                 ' The include is inserted in front of the selection, which is kept after it.
-                txtMain.SelectedText = IncString & txtMain.SelectedText
+                txtMain.SelectedText = "[include=" & IncludeName & "]" & txtMain.SelectedText
                 MarkIncludes(txtMain)
                 txtMain.Focus()
             End If
@@ -523,29 +521,29 @@ Friend Class frmEditor
         txtMain.SelectionLength = 0
 
         If e.Effect = DragDropEffects.Copy Then
-            Dim Matching As Object
-            Dim strFile As String
+            Dim DroppedFiles As Object
+            Dim Snippet As String
             Dim Loc As Integer
             Dim Filename As String
 
-            Matching = e.Data.GetData(DataFormats.FileDrop)
+            DroppedFiles = e.Data.GetData(DataFormats.FileDrop)
 
-            For Loc = 0 To UBound(Matching)
+            For Loc = 0 To UBound(DroppedFiles)
 
-                Filename = Matching(Loc)
+                Filename = DroppedFiles(Loc)
                 ' The project path is removed, case-insensitively, and "\" is turned into "/" so
                 ' the dropped file becomes a site-relative web path.
                 Filename = Replace(Filename, cPaths.ProjectPath, "", , , vbTextCompare)
                 Filename = Replace(Filename, "\", "/", , , vbBinaryCompare)
 
                 If cFile.ExtOnly(Filename) <> "" And InStr(1, ".jpg.png.gif", cFile.ExtOnly(Filename), vbTextCompare) > 0 Then
-                    strFile = "<img src='@' alt='#'>" & vbCrLf
+                    Snippet = "<img src='@' alt='#'>" & vbCrLf
                 Else
-                    strFile = "<a href='@' title='#'>link text</a>" & vbCrLf
+                    Snippet = "<a href='@' title='#'>link text</a>" & vbCrLf
                 End If
                 ' "@" is replaced before "#", so a "#" in the path itself is also replaced by the
                 ' file name.
-                txtMain.SelectedText = Replace(Replace(strFile, "@", Filename), "#", cFile.FileOnly(Filename))
+                txtMain.SelectedText = Replace(Replace(Snippet, "@", Filename), "#", cFile.FileOnly(Filename))
             Next
         End If
 
