@@ -810,10 +810,10 @@ Friend Class frmEditor
     End Sub
 
     ''' <summary>
-    ''' This takes no arguments although Upload passes a filename; VB's relaxed delegates let the
-    ''' handler ignore it. Compile is raised before Upload.
+    ''' The child's filename is not used: Compile is raised for this editor's file, then Upload for
+    ''' the top template.
     ''' </summary>
-    Private Sub Editor_Upload()
+    Private Sub Editor_Upload(ByVal Filename As String)
         If Not SaveCurrent() Then Exit Sub
         RaiseEvent Compile(CurrentFilename)
         RaiseEvent Upload(ParentTemplate)
