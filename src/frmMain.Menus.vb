@@ -232,7 +232,7 @@ Partial Friend Class frmMain
     Public Sub mnuCopyTemplate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCopyTemplate.Click
         Dim o As New clsFileSel
         Dim strLastExt As String
-        Dim strLastFilename As String = "New.template"
+        Dim strLastFilename As String
         Dim strNewFilename As String
 
         ' The focused template is the one copied; with none there is nothing to copy.

@@ -667,11 +667,11 @@ HideProgress:
 
             ' Read before the declaration is stripped on the next lines.
             strKeywordsString = ExtractVariableFromTemplateContent(TemplateContent, PAGE_KEYWORDS)
-            PositionVarStart = TemplateContent.IndexOf("[var pagekeywords=", StringComparison.OrdinalIgnoreCase)
+            PositionVarStart = TemplateContent.IndexOf(MakeVarDec(PAGE_KEYWORDS), StringComparison.OrdinalIgnoreCase)
             ' Templates without the declaration are skipped silently, but the progress bar still
             ' counts them.
             If PositionVarStart < 0 Then Continue For
-            TemplateContent = cHtml.StripBetweenTagsF(TemplateContent, "[var pagekeywords=", "]")
+            TemplateContent = cHtml.StripBetweenTagsF(TemplateContent, MakeVarDec(PAGE_KEYWORDS), "]")
 
             ' With no existing keywords, the input is used as typed, without removing repeats or
             ' empty entries.
